@@ -1,0 +1,141 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class controles_seg_cnt_tipoContrato
+
+    '''<summary>
+    '''Control ToggleButtonExtender1.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents ToggleButtonExtender1 As Global.AjaxControlToolkit.ToggleButtonExtender
+
+    '''<summary>
+    '''Control lbl_estadoFormulario.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents lbl_estadoFormulario As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''Control chb_ayudaCampo.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents chb_ayudaCampo As Global.System.Web.UI.WebControls.CheckBox
+
+    '''<summary>
+    '''Control lbl_tipoContrato.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents lbl_tipoContrato As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''Control txt_tipoContrato.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents txt_tipoContrato As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''Control rfv_tipoContrato.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents rfv_tipoContrato As Global.System.Web.UI.WebControls.RequiredFieldValidator
+
+    '''<summary>
+    '''Control lbl_tipoContrato_codigo.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents lbl_tipoContrato_codigo As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''Control txt_tipoContrato_codigo.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents txt_tipoContrato_codigo As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''Control vlsFormulario.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents vlsFormulario As Global.System.Web.UI.WebControls.ValidationSummary
+
+    '''<summary>
+    '''Control imbGuardar.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents imbGuardar As Global.controles.BotonImagen
+
+    '''<summary>
+    '''Control pan_formulario.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents pan_formulario As Global.System.Web.UI.WebControls.Panel
+
+    '''<summary>
+    '''Control hddEstadoFormulario.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents hddEstadoFormulario As Global.System.Web.UI.WebControls.HiddenField
+
+    '''<summary>
+    '''Control Bocadillo.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents Bocadillo As Global.controles_general_bocadillo
+
+    '''<summary>
+    '''Profile público fuertemente tipado.
+    '''</summary>
+    Protected ReadOnly Property Profile() As Global.System.Web.Profile.DefaultProfile
+        Get
+            Return CType(Me.Context.Profile,Global.System.Web.Profile.DefaultProfile)
+        End Get
+    End Property
+
+    '''<summary>
+    '''Instancia de la aplicación.
+    '''</summary>
+    Protected ReadOnly Property ApplicationInstance() As Global.System.Web.HttpApplication
+        Get
+            Return CType(Me.Context.ApplicationInstance,Global.System.Web.HttpApplication)
+        End Get
+    End Property
+End Class

@@ -40,7 +40,7 @@ Partial Class controles_seg_seg_cargo
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' Only edition and duplication save, and search only refreshes the grid; exploration does
         ' nothing on click.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.edicion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             Call s_guardarFormulario()
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' Requires the master page to hold an UpdatePanel with id upp_barra, otherwise this
@@ -78,7 +78,7 @@ Partial Class controles_seg_seg_cargo
     ''' </summary>
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.exploracion Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             Call s_ocultarControlesBusqueda()
             Call s_quitarPropiedadesEdicion()
             txt_cargo.CssClass = "txt_formulario_blo"
@@ -106,7 +106,7 @@ Partial Class controles_seg_seg_cargo
             ' what Double.TryParse expects in f_str_obtenerFiltro.
             ftb_valorHora.ValidChars = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator
         End If
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.edicion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             Call s_ocultarControlesBusqueda()
             Call s_controlesEdicion()
             txt_cargo.CssClass = "txt_formulario"
@@ -185,14 +185,14 @@ Partial Class controles_seg_seg_cargo
             'Establecemos el estado que mande el registro
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.edicion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.edicion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.exploracion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoFormulario = enu_estadoFormulario.exploracion
+                Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         End If
     End Sub

@@ -27,7 +27,7 @@ Partial Class controles_seg_cat_detalleRepuesto
     ''' </summary>
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         'si estamos editando o duplicando
-        If a_enu_estadoFormulario = enu_estadoFormulario.editando Or a_enu_estadoFormulario = enu_estadoFormulario.duplicando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' Needs an UpdatePanel named upp_barra on the master page. Without it this line
@@ -35,7 +35,7 @@ Partial Class controles_seg_cat_detalleRepuesto
             DirectCast(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
 
             'si estamos buscando
-        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.buscando Then
+        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
         End If
     End Sub
@@ -77,7 +77,7 @@ Partial Class controles_seg_cat_detalleRepuesto
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
 
-        If a_enu_estadoFormulario = enu_estadoFormulario.consultando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
 
             txt_detalleRepuesto.CssClass = "txt_formulario_blo"
@@ -86,7 +86,7 @@ Partial Class controles_seg_cat_detalleRepuesto
             bus_catalogo_repuesto_hijo.CssClass = "_blo"
             txt_cantidad.CssClass = "txt_numero_blo"
         End If
-        If a_enu_estadoFormulario = enu_estadoFormulario.buscando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             s_limpiarControles()
             s_mostrarControlesBusqueda()
 
@@ -96,7 +96,7 @@ Partial Class controles_seg_cat_detalleRepuesto
             bus_catalogo_repuesto_hijo.CssClass = "_bus"
             txt_cantidad.CssClass = "txt_numero_bus"
         End If
-        If a_enu_estadoFormulario = enu_estadoFormulario.editando Or a_enu_estadoFormulario = enu_estadoFormulario.duplicando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
 
             txt_detalleRepuesto.CssClass = "txt_formulario"
@@ -155,14 +155,14 @@ Partial Class controles_seg_cat_detalleRepuesto
 
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.editando
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.editando
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.consultando
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.consultando
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         End If
     End Sub
@@ -194,7 +194,7 @@ Partial Class controles_seg_cat_detalleRepuesto
 
         If a_int_idRegistroSeleccionado = 0 Then 'insertando
             l_str_resultadoOperacion = l_cat_detalleRepuesto.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicando Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 ' The new record's id only exists after the insert, so the linked rows of the
                 ' source record can be copied to it only at this point.
                 Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_detalleRepuesto", a_int_idRegistroDuplicar, l_cat_detalleRepuesto.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("cat_detalleRepuesto"), web.f_str_licencia(True))

@@ -245,12 +245,12 @@ Partial Class controles_seg_doc_documento_solicitud
     ''' <remarks></remarks>
     Protected Sub s_esconderCampoFechaCierre()
 
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.edicion Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             lbl_fechaCierre_ff.Visible = True
             fec_fechaCierre_ff.Visible = True
         Else
             'Valida si ya tiene la fecha de cierre para ocultarla
-            If fec_fechaCierre_ff.FechaSeleccionada <> CDate("01/01/1900") And fec_fechaCierre_ff.FechaSeleccionada <> Nothing And (Me.a_enu_estadoFormulario = enu_estadoFormulario.moduloEspecifico Or Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo) Then
+            If fec_fechaCierre_ff.FechaSeleccionada <> CDate("01/01/1900") And fec_fechaCierre_ff.FechaSeleccionada <> Nothing And (Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo) Then
                 lbl_fechaCierre_ff.Visible = True
                 fec_fechaCierre_ff.Visible = True
             Else

@@ -64,7 +64,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
 
         ' Saving happens only in the two insert-ready states. In draft state the button only
         ' refreshes the list with the current filter, and in any other state it does nothing.
-        If (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertarEnCarga) Then
+        If (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar) Then
 
             s_guardarFormulario()
 
@@ -76,7 +76,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
             End If
             'Todos los mensajes que se muestre se generan desde otra persona
 
-        ElseIf (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Borrador) Then
+        ElseIf (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda) Then
 
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
 
@@ -102,7 +102,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
         ' values.
         If (a_int_idRegistroSeleccionado = 0 And
             bus_tercero_cliente.ValorSeleccionado > 0 And
-            (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertarEnCarga Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertar)) Then
+            (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo)) Then
 
             Dim ter_tercero As New samm_datos.ter_tercero(bus_tercero_cliente.ValorSeleccionado, -1)
 
@@ -123,7 +123,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
         ' from the branch.
         If (a_int_idRegistroSeleccionado = 0 And
             bus_sucursal.ValorSeleccionado > 0 And
-            (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertarEnCarga Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertar)) Then
+            (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo)) Then
 
             Dim ter_sucursal As New samm_datos.ter_sucursal(bus_sucursal.ValorSeleccionado, -1)
 
@@ -161,7 +161,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
         ' record being inserted.
         If (a_int_idRegistroSeleccionado = 0 And
          bus_equipo.ValorSeleccionado > 0 And
-         (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertarEnCarga Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.ListoParaInsertar)) Then
+         (a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo)) Then
 
             ' The taxonomy control is given the equipment before the fields are filled, so it can
             ' load the taxonomy for that equipment.

@@ -47,7 +47,7 @@ Partial Class controles_seg_equ_prestamo
 
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
 
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_insertar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_duplicar Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
             s_guardarFormulario()
 
@@ -63,7 +63,7 @@ Partial Class controles_seg_equ_prestamo
 
             End If
 
-        ElseIf a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_buscar Then
+        ElseIf a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
 
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
 
@@ -110,7 +110,7 @@ Partial Class controles_seg_equ_prestamo
 
         ' The base runs first so the state-specific settings below override it.
         MyBase.s_cambiarEstadoControles()
-        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_visualizar Then
+        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion Then
 
             s_ocultarControlesBusqueda()
 
@@ -134,7 +134,7 @@ Partial Class controles_seg_equ_prestamo
             fec_fechaPrestamo_ff.a_bln_obligatorio = False
         End If
 
-        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_buscar Then
+        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
 
             ' Entering search mode clears all fields so the filter built from them starts empty.
             s_limpiarControles()
@@ -158,7 +158,7 @@ Partial Class controles_seg_equ_prestamo
             fec_fechaPrestamo_ff.a_bln_obligatorio = False
         End If
 
-        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_insertar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_duplicar Then
+        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             s_controlesEdicion()
 
@@ -177,7 +177,7 @@ Partial Class controles_seg_equ_prestamo
 
             ' A duplicate always restarts its loan date at the current moment instead of keeping
             ' the source record's date.
-            If fec_fechaPrestamo_ff.FechaSeleccionada = "#12:00:00 AM#" Or Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_duplicar Then
+            If fec_fechaPrestamo_ff.FechaSeleccionada = "#12:00:00 AM#" Or Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
                 fec_fechaPrestamo_ff.FechaSeleccionada = Date.Now
             End If
         End If
@@ -269,20 +269,20 @@ Partial Class controles_seg_equ_prestamo
                 ' whether a_int_idRegistroSeleccionado is 0.
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
                     ' Crear
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_insertar
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
 
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
                     ' Editar
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_insertar
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
 
                 Else
                     ' Ver
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_visualizar
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
 
                 End If
 
             Else
-                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_visualizar
+                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
             End If
 
             ' Status 2 locks only the loan date and the technician. Other fields keep the
@@ -346,7 +346,7 @@ Partial Class controles_seg_equ_prestamo
             ' Insertar
             str_error = in_equ_prestamo.f_strInsertar(samm_web.web.f_str_licencia(True), samm_web.web.f_str_empresaActual(), Nothing)
 
-            If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.e_duplicar Then
+            If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
                 ' Runs after the insert, so in_equ_prestamo.a_int_id already holds the new id.
                 ' Related intermediate rows are copied from a_int_idRegistroDuplicar to it.

@@ -72,7 +72,7 @@ Public Class controles_seg_lic_licencia
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' The save button has two jobs: it saves in sinEditar or duplicando and runs the search in
         ' buscando. In any other state, such as sinPermisos, it does nothing.
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.sinEditar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicando Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             ' The grid is refreshed only when s_guardarFormulario returns normally. A save error
             ' throws before this line.
@@ -80,7 +80,7 @@ Public Class controles_seg_lic_licencia
             ' The master page must hold an UpdatePanel with ID upp_barra. Without it the cast
             ' yields Nothing and Update throws.
             CType(Page.Master.FindControl("upp_barra"), System.Web.UI.UpdatePanel).Update()
-        ElseIf a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.buscando Then
+        ElseIf a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
             OnActualizaGrilla(New System.Web.UI.WebControls.CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
         End If
     End Sub
@@ -119,7 +119,7 @@ Public Class controles_seg_lic_licencia
     ''' </summary>
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.sinPermisos Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             txt_licencia.CssClass = "txt_formulario_blo"
             txt_licencia_codigo.CssClass = "txt_formulario_blo"
@@ -132,7 +132,7 @@ Public Class controles_seg_lic_licencia
             bus_tercero.CssClass = "_blo"
             bus_catalogo.CssClass = "_blo"
         End If
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.buscando Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
             ' Entering search clears the loaded record so the filter starts empty. It also shows
             ' the "to" date pickers used as range upper bounds.
             s_limpiarControles()
@@ -149,7 +149,7 @@ Public Class controles_seg_lic_licencia
             bus_tercero.CssClass = "_bus"
             bus_catalogo.CssClass = "_bus"
         End If
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.sinEditar Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicando Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
 
             txt_licencia.CssClass = "txt_formulario"
@@ -227,15 +227,15 @@ Public Class controles_seg_lic_licencia
             If m_bol_registroEditable Then
                 If (a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear) OrElse (a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar) Then
                     '-> Esta agregando o puede editar
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.sinEditar
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
                 Else
                     '-> Solo puede leer
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.sinPermisos
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
                 End If
             Else
                 ' Records that are not editable are always shown read-only, whatever the user's
                 ' permissions. Tercero and catalogo show the *_aux texts instead of ids.
-                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.sinPermisos
+                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
             End If
         End If
 
@@ -262,7 +262,7 @@ Public Class controles_seg_lic_licencia
             _str_error = _lic_licencia.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
             ' Runs after the insert because it needs the new a_int_id. It copies the related rows
             ' of a_int_idRegistroDuplicar onto the new record.
-            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicando Then
+            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
                 Aplicacion.f_str_duplicarRegistroEnIntermedias("lic_licencia", a_int_idRegistroDuplicar, _lic_licencia.a_int_id, web.f_int_usuarioActual(), web.f_str_empresaActual("lic_licencia"),
                 web.f_str_licencia(True))
             End If

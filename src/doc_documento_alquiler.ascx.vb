@@ -51,7 +51,7 @@ Partial Class controles_doc_documento_alquiler
         Dim str_mensajeError As String = ""
         ' In search mode the save button runs the search: the filter built from the form is
         ' sent to the grid.
-        If a_enu_estadoFormulario = enu_estadoFormulario.consulta Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
 
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
         Else
@@ -188,7 +188,7 @@ Partial Class controles_doc_documento_alquiler
         End If
         bus_estados.a_str_filtros = "id_tipoDocumento=" & enu_tipoDocumento.alquiler
         s_ocultarSeleccionados()
-        If a_enu_estadoFormulario = enu_estadoFormulario.consulta Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' The blank client ids detach these pickers from the prefix box and the deadline
             ' hour box while searching.
             bus_subtipoDocumento.a_str_clientIDTxtPrefijo = ""
@@ -210,7 +210,7 @@ Partial Class controles_doc_documento_alquiler
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
 
-        If a_enu_estadoFormulario = enu_estadoFormulario.edicion Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             s_quitarPropiedadesEdicion()
             fec_fecha_fh.CssClass = "txt_fecha_blo"
@@ -236,7 +236,7 @@ Partial Class controles_doc_documento_alquiler
             bus_usuarioAsignado.CssClass = "_blo"
             bus_subtipoDocumento.CssClass = "_blo"
         End If
-        If a_enu_estadoFormulario = enu_estadoFormulario.consulta Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             imbGuardar.Attributes.Item("onkeypress") = ""
             ' Set before s_limpiarControles. For an unsaved record that method reruns
             ' s_inicializarControles, which reads m_bol_buscar to allow prospects as customers
@@ -437,10 +437,10 @@ Partial Class controles_doc_documento_alquiler
                 ElseIf Me.a_int_idRegistroSeleccionado > 0 AndAlso Me.a_bln_puedeEditar Then
                     a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.edicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.edicion
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
             ' This is the final value of the number box; the assignments above it are
             ' overwritten.

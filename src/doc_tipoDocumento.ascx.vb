@@ -21,8 +21,8 @@ Partial Class controles_seg_doc_tipoDocumento
     Protected Sub imbGuardar_Click(sender As Object, e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' The same button saves while creating or duplicating and runs a search while searching.
         ' Any other state does nothing.
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Creando _
-                Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Duplicando Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo _
+                Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             ' This is skipped when s_guardarFormulario throws, so the grid is refreshed only after
             ' a successful save.
@@ -31,7 +31,7 @@ Partial Class controles_seg_doc_tipoDocumento
             ' renders only the panels it triggers. If the master has no such control, this throws
             ' a NullReferenceException.
             CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.buscando Then
+        ElseIf a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
         End If
     End Sub
@@ -69,7 +69,7 @@ Partial Class controles_seg_doc_tipoDocumento
         ' every state except search, which enables it again.
         MyBase.s_cambiarEstadoControles()
         rbl_esSalida.Enabled = False
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizando Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion Then
             'oculto los controles de búsqueda
             s_ocultarControlesBusqueda()
             txt_tipoDocumento.CssClass = "txt_formulario_blo"
@@ -83,7 +83,7 @@ Partial Class controles_seg_doc_tipoDocumento
             rbl_esUrgente.CssClass = "rbl_blo"
         End If
 
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.buscando Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
             ' Fields are cleared before searching so the filter starts empty.
             s_limpiarControles()
             s_mostrarControlesBusqueda()
@@ -104,8 +104,8 @@ Partial Class controles_seg_doc_tipoDocumento
             rbl_esUrgente.Enabled = True
         End If
 
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Creando _
-            Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Duplicando Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo _
+            Or a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             txt_tipoDocumento.CssClass = "txt_formulario"
             txt_tipoDocumento_codigo.CssClass = "txt_formulario"
@@ -203,14 +203,14 @@ Partial Class controles_seg_doc_tipoDocumento
             ' button save. Anything else opens read-only.
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Creando
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Creando
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizando
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
                 End If
             Else
-                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizando
+                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
             End If
             ' Record 9 shows an extra resource message. Every other id clears it so it does not
             ' linger from the previous record.
@@ -269,7 +269,7 @@ Partial Class controles_seg_doc_tipoDocumento
         ' a_int_idRegistroDuplicar are copied to the new id that the insert leaves in a_int_id.
         If a_int_idRegistroSeleccionado = 0 Then
             lstr_mensajeError = lobj_tipoDocumento.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual, Nothing)
-            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.Duplicando Then ' valida duplicado o nuevo
+            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then ' valida duplicado o nuevo
                 samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_tipoDocumento", a_int_idRegistroDuplicar, lobj_tipoDocumento.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_tipoDocumento"), web.f_str_licencia(True))
             End If
         Else

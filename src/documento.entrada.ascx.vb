@@ -207,14 +207,14 @@ Partial Public Class controles_seg_doc_documento_entrada
             ' other case the form opens read-only.
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.Consultar
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.Consultar
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         Else
             Dim l_str_ruta As String
@@ -479,7 +479,7 @@ Partial Public Class controles_seg_doc_documento_entrada
                 End If
                 If v_str_error = "" Then
                     '----------------------------------------------------------------
-                    If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.DuplicarObjeto Then
+                    If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
                         Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento.entrada", a_int_idRegistroDuplicar, v_doc_registro.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_documento.entrada"), web.f_str_licencia(True))
                     End If
                     '----------------------------------------------------------------

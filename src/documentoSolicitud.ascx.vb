@@ -26,7 +26,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
         Dim str_cargo As String = dtt_informacion.Rows(0).Item("seg_cargo_cargo")
         Dim str_email As String = dtt_informacion.Rows(0).Item("email")
 
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.SOLO_LECTURA Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             Me.s_ocultarControlesBusqueda()
             Me.s_quitarPropiedadesEdicion()
             'Zona segundo nivel de ubicaciones escondido
@@ -85,7 +85,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
 
         End If
 
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.BUSQUEDA Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             bus_sucursal.a_bol_recursivoTodoelArbol = False
             bus_tercero_cliente.a_str_filtros = ""
 
@@ -153,9 +153,9 @@ Partial Public Class controles_seg_doc_documento_solicitud
 
         End If
 
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.NUEVO Or Me.a_enu_estadoFormulario = enu_estadoFormulario.EDICION Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.EDICION Then
+            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 ' The due date comes from the selected priority and the request date. Both
                 ' 1/1/1900 and Date.MinValue count as no date, and then the configured date is
                 ' used instead.
@@ -231,7 +231,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
             tax_taxonomia.CssClass = ""
             lbl_taxonomia.Visible = True
 
-            If Me.a_int_idRegistroSeleccionado And Me.a_enu_estadoFormulario = enu_estadoFormulario.NUEVO Then
+            If Me.a_int_idRegistroSeleccionado And Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
                 bus_equipo.a_str_filtros = "equ_estadoEquipo_activo='True'"
                 bus_equipo.s_enlazar()
             Else
@@ -347,9 +347,9 @@ Partial Public Class controles_seg_doc_documento_solicitud
         Else
             ' For an existing record, the request date is locked in new mode and editable in edit
             ' mode.
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.NUEVO Then
+            If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
                 fec_fecha_fh.a_bol_deshabilitar = True
-            ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.EDICION Then
+            ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 fec_fecha_fh.a_bol_deshabilitar = False
             End If
         End If

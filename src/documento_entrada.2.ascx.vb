@@ -538,11 +538,11 @@ Partial Public Class controles_seg_doc_documento_entrada
 
             ' For an existing record, the date stays locked in the Nuevo state and is editable in
             ' Borrador. In any other state the flag keeps its earlier value.
-            If a_enu_estadoFormulario = enu_estadoFormulario.Nuevo Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
 
                 fec_fecha_fh.a_bol_deshabilitar = True
 
-            ElseIf a_enu_estadoFormulario = enu_estadoFormulario.Borrador Then
+            ElseIf a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
                 fec_fecha_fh.a_bol_deshabilitar = False
 
@@ -659,7 +659,7 @@ Partial Public Class controles_seg_doc_documento_entrada
         End If
         ' And evaluates both sides, but both are plain values, so the outcome matches AndAlso.
         ' Controls are filled only for a form in the Nuevo state.
-        If p_bol_llenarControles And a_enu_estadoFormulario = enu_estadoFormulario.Nuevo Then
+        If p_bol_llenarControles And a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
             s_llenarcontroles(objTercero)
 
         End If

@@ -14,7 +14,7 @@ Partial Class controles_seg_doc_documento_entrada
             Else
                 busContactos.a_str_parametros = "&ter=" & v_obj_ter_sucursal.a_int_id_tercero & "&suc=" & bus_sucursal.ValorSeleccionado
             End If
-            If p_bol_llenarControles And a_enu_estadoFormulario = enu_estadoFormulario.ninguno Then
+            If p_bol_llenarControles And a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
                 s_llenarcontroles(v_obj_ter_sucursal)
             End If
             'lleno los contactos de la sucursal
@@ -27,7 +27,7 @@ Partial Class controles_seg_doc_documento_entrada
                 Else
                     s_filtroContacto("id in (" & samm_logica.Miscelanea.f_str_campoToComas(v_dtt_contactosSucursales, "id_contacto") & ")")
                 End If
-                If a_enu_estadoFormulario = enu_estadoFormulario.ninguno And a_int_idRegistroSeleccionado = 0 Then
+                If a_enu_estadoFormulario = enu_estadoFormulario.nuevo And a_int_idRegistroSeleccionado = 0 Then
                     busContactos.ValorSeleccionado = v_dtt_contactosSucursales.Rows(0)("id_contacto")
                 End If
                 busContactos.s_enlazar()
@@ -37,7 +37,7 @@ Partial Class controles_seg_doc_documento_entrada
     End Sub
 
     Protected Sub bus_prioridadDocumento_seleccionar(ByVal sender As Object, ByVal e As System.EventArgs) Handles bus_prioridadDocumento.seleccionar
-        If a_enu_estadoFormulario = enu_estadoFormulario.ninguno Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
             fec_fechaLimite_fh.FechaSeleccionada = samm_logica.Documento.f_dat_fechaLimite(bus_prioridadDocumento.ValorSeleccionado, IIf(fec_fecha_fh.FechaSeleccionada <> #1/1/1900# And fec_fecha_fh.FechaSeleccionada <> Nothing, fec_fecha_fh.FechaSeleccionada, samm_web.web.f_dta_fechaConfigurada), New samm_datos.equ_equipo)
         End If
     End Sub
@@ -170,7 +170,7 @@ Partial Class controles_seg_doc_documento_entrada
 
     Protected Sub busContactos_seleccionar(ByVal sender As Object, ByVal e As System.EventArgs) Handles busContactos.seleccionar
         If busContactos.ValorSeleccionado <> "" Then
-            If a_int_idRegistroSeleccionado = 0 And a_enu_estadoFormulario = enu_estadoFormulario.ninguno Then
+            If a_int_idRegistroSeleccionado = 0 And a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
                 s_llenarcontroles(New samm_datos.ter_contacto(CInt(busContactos.ValorSeleccionado.Split(","c)(0))))
             End If
         End If
@@ -218,12 +218,12 @@ Partial Class controles_seg_doc_documento_entrada
     End Sub
 
     Protected Sub s_esconderCampoFechaCierre()
-        If a_enu_estadoFormulario = enu_estadoFormulario.actualizacion Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             lbl_fechaCierre_ff.Visible = True
             fec_fechaCierre_ff.Visible = True
             Exit Sub
         End If
-        If fec_fechaCierre_ff.FechaSeleccionada <> "01/01/1900" And fec_fechaCierre_ff.FechaSeleccionada <> Nothing And (a_enu_estadoFormulario = enu_estadoFormulario.ninguno Or a_enu_estadoFormulario = enu_estadoFormulario.consulta) Then
+        If fec_fechaCierre_ff.FechaSeleccionada <> "01/01/1900" And fec_fechaCierre_ff.FechaSeleccionada <> Nothing And (a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.visualizacion) Then
             lbl_fechaCierre_ff.Visible = True
             fec_fechaCierre_ff.Visible = True
         Else

@@ -60,7 +60,7 @@ Public Class controles_seg_equ_falla
 
         ' Duplicar saves like Adicionar; it differs only in copying the intermediate tables after
         ' the insert.
-        If a_enu_estadoFormulario = enu_estadoFormulario.Adicionar Or a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
             s_guardarFormulario()
 
@@ -73,7 +73,7 @@ Public Class controles_seg_equ_falla
             End If
 
 
-        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
         End If
     End Sub
@@ -130,7 +130,7 @@ Public Class controles_seg_equ_falla
         lblMensaje.Text = ""
 
         'Si el formulario es de visualizacion
-        If a_enu_estadoFormulario = enu_estadoFormulario.Visualizacion Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             'Ocultar los controles
             s_ocultarControlesBusqueda()
             'Cambiar  la propiedad de los controles
@@ -142,7 +142,7 @@ Public Class controles_seg_equ_falla
 
         End If
         'Si el formulario es buscar
-        If a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
 
             ' Search mode clears the fields, so the filter starts with no conditions.
             s_limpiarControles()
@@ -158,7 +158,7 @@ Public Class controles_seg_equ_falla
 
         End If
         'Si el formulario es adicionar
-        If a_enu_estadoFormulario = enu_estadoFormulario.Adicionar Or a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
 
             txt_falla.CssClass = "txt_formulario"
@@ -228,14 +228,14 @@ Public Class controles_seg_equ_falla
             ' Editing uses the Adicionar state. Without create or edit permission the record is
             ' only shown.
             If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                a_enu_estadoFormulario = enu_estadoFormulario.Adicionar
+                a_enu_estadoFormulario = enu_estadoFormulario.nuevo
             ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                a_enu_estadoFormulario = enu_estadoFormulario.Adicionar
+                a_enu_estadoFormulario = enu_estadoFormulario.nuevo
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.Visualizacion
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         Else
-            a_enu_estadoFormulario = enu_estadoFormulario.Visualizacion
+            a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
         End If
 
     End Sub
@@ -277,7 +277,7 @@ Public Class controles_seg_equ_falla
             If a_int_idRegistroSeleccionado = 0 Then
                 m_str_error = m_objRegistro.f_strInsertar(f_str_licencia(True), f_str_empresaActual(), Nothing)
                 'Si es duplicar
-                If a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+                If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                     'Duplicar las tablas intermedias
                     samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("equ_falla", a_int_idRegistroDuplicar, m_objRegistro.a_int_id, f_int_usuarioActual, f_str_empresaActual("equ_falla"), f_str_licencia(True))
                 End If

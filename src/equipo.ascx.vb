@@ -39,7 +39,7 @@ Partial Class controles_seg_cat_catalogo_equipo
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' Only new and duplicated records are saved. Search mode sends the filter to the grid, and
         ' read-only mode does nothing here.
-        If Me.a_enu_estadoformulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoformulario = enu_estadoFormulario.duplicado Then
+        If Me.a_enu_estadoformulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoformulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             ' An empty message is the success signal. s_guardarFormulario sets lbl_mensaje only
             ' when the inventory code is rejected, and any other save failure throws instead.
@@ -121,7 +121,7 @@ Partial Class controles_seg_cat_catalogo_equipo
     Protected Overrides Sub s_cambiarEstadoControles()
         ' The base state change runs first, and the CSS classes set here are applied after it.
         MyBase.s_cambiarEstadoControles()
-        If Me.a_enu_estadoformulario = enu_estadoFormulario.consulta Then
+        If Me.a_enu_estadoformulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             s_quitarPropiedadesEdicion()
 
@@ -173,7 +173,7 @@ Partial Class controles_seg_cat_catalogo_equipo
             txt_descripcion.CssClass = "txt_formulario_bus"
             rbl_bloquearCostear.CssClass = "rbl_bus"
         End If
-        If (Me.a_enu_estadoformulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoformulario = enu_estadoFormulario.duplicado) Then
+        If (Me.a_enu_estadoformulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoformulario = enu_estadoFormulario.duplicar) Then
             s_ocultarControlesBusqueda()
             s_controlesEdicion()
 
@@ -323,10 +323,10 @@ Partial Class controles_seg_cat_catalogo_equipo
                 ElseIf Me.a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
                     Me.a_enu_estadoformulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoformulario = enu_estadoFormulario.consulta
+                    Me.a_enu_estadoformulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoformulario = enu_estadoFormulario.consulta
+                Me.a_enu_estadoformulario = enu_estadoFormulario.visualizacion
             End If
         End If
     End Sub
@@ -427,7 +427,7 @@ Partial Class controles_seg_cat_catalogo_equipo
         If Me.a_int_idRegistroSeleccionado = 0 Then
             str_resultado = obj_catalogo_equipo.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
 
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicado Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 'Duplicaste registro
                 samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_catalogo.equipo",
                                                                            Me.a_int_idRegistroDuplicar,

@@ -53,7 +53,7 @@ Partial Class controles_seg_gas_gasto
         ' Saving only happens in Editar or Duplicar, and searching only in Buscar. In Visualizar
         ' the click does nothing. After a save the grid gets an empty filter, so it reloads every
         ' record.
-        If (a_enu_estadoFormulario = enu_estadoFormulario.Editar Or a_enu_estadoFormulario = enu_estadoFormulario.Duplicar) Then
+        If (a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
             'guarda el registro
             s_guardarFormulario()
             'pone el filtro de la grilla como cadena vacia para que la grilla se actualice
@@ -61,7 +61,7 @@ Partial Class controles_seg_gas_gasto
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             'actualiza el update panel de la barra de botones y mensajes
             CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             'Si el estado del formulario es modo Buscar toma el filtro y actualiza la grilla
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
         End If
@@ -125,7 +125,7 @@ Partial Class controles_seg_gas_gasto
 
         ' s_controlesBuscar runs after s_ocultarControlesBusqueda, so txt_valor and lbl_valor end
         ' up visible in Visualizar.
-        If a_enu_estadoFormulario = enu_estadoFormulario.Visualizar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             'oculta los controles de búsqueda
             s_ocultarControlesBusqueda()
             'HACE VISIBLES LOS CONTROLES NECESARIOS PARA BUSCAR 
@@ -153,7 +153,7 @@ Partial Class controles_seg_gas_gasto
 
         ' The controls are cleared first, so no values from a viewed record remain in the search
         ' conditions.
-        If a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             'reinicia los controles a su valor inicial
             s_limpiarControles()
             'Metodo para mostrar los controles de busqueda asociados a los controles de la presentacion
@@ -188,7 +188,7 @@ Partial Class controles_seg_gas_gasto
             CType(bus_estados, busquedaAvanzada).CssClass = "_bus"
         End If
 
-        If a_enu_estadoFormulario = enu_estadoFormulario.Editar Or a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             'Se ocultan los controles de búsqueda
             s_ocultarControlesBusqueda()
             'HACE VISIBLES LOS CONTROLES DE EDICIÓN 
@@ -201,7 +201,7 @@ Partial Class controles_seg_gas_gasto
                 lbl_valor.Visible = False
                 txt_valor.Visible = False
                 txt_valor.Text = "0"
-                If a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+                If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
                     lbl_valor_busA.Visible = False
                     lbl_valor_busDesde.Visible = False
                     txt_valor_bus.Visible = False
@@ -210,7 +210,7 @@ Partial Class controles_seg_gas_gasto
                 'Se deben visibilizar los controles cuando el tipode gasto<>Registro
                 lbl_valor.Visible = True
                 txt_valor.Visible = True
-                If a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+                If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
                     lbl_valor_busA.Visible = True
                     lbl_valor_busDesde.Visible = True
                     txt_valor_bus.Visible = True
@@ -348,14 +348,14 @@ Partial Class controles_seg_gas_gasto
             If m_bol_registroEditable Then
                 If (a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear) Then
                     'pone el estado del formulario en edición
-                    a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf (a_int_idRegistroSeleccionado > 0 And l_est.a_str_estadoTipoDocumento_codigo <> "CER" AndAlso a_bln_puedeEditar) Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.Visualizar
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.Visualizar
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
             bus_estados.ValorSeleccionado = l_gas_gasto.a_int_id_estadoTipoDocumento
         End If
@@ -431,7 +431,7 @@ Partial Class controles_seg_gas_gasto
 
             'si después de crear se define que es un duplicado el registro, la clase intermedia
             'los inserta automaticamente y se agrega la duplización de los documentos
-            If a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 Aplicacion.f_str_duplicarRegistroEnIntermedias("gas_gasto", a_int_idRegistroDuplicar, l_gas_gasto.a_int_id, f_int_usuarioActual(), f_str_empresaActual("gas_gasto"), f_str_licencia(True))
             End If
 
@@ -681,7 +681,7 @@ Partial Class controles_seg_gas_gasto
             txt_valor.Visible = False
             ' A Registro type carries no amount, so 0 is stored in the hidden field.
             txt_valor.Text = 0
-            If a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
                 lbl_valor_busA.Visible = False
                 lbl_valor_busDesde.Visible = False
                 txt_valor_bus.Visible = False
@@ -695,7 +695,7 @@ Partial Class controles_seg_gas_gasto
             txt_valor.Visible = True
             ' Clearing the text makes the user enter the amount for this type.
             txt_valor.Text = ""
-            If a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
                 lbl_valor_busA.Visible = True
                 lbl_valor_busDesde.Visible = True
                 txt_valor_bus.Visible = True

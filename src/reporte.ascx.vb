@@ -80,7 +80,7 @@ Public Class controles_seg_rep_reporte
     Protected Overrides Sub s_cambiarEstadoControles()
         ' The base class runs first, and then each state sets this form's own styles.
         MyBase.s_cambiarEstadoControles()
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Visualizacion Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             txt_reporte.CssClass = "txt_formulario_blo"
             txt_reporte_codigo.CssClass = "txt_formulario_blo"
@@ -90,7 +90,7 @@ Public Class controles_seg_rep_reporte
             rbl_tieneGraficos.CssClass = "rbl_blo"
             txt_orden.CssClass = "txt_hora_blo"
         End If
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' Entering Busqueda clears every field, so a search starts with no criteria.
             s_limpiarControles()
             s_mostrarControlesBusqueda()
@@ -103,7 +103,7 @@ Public Class controles_seg_rep_reporte
             txt_orden.CssClass = "txt_hora_bus"
         End If
         ' Edicion and Duplicar share the same editable styles.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             txt_reporte.CssClass = "txt_formulario"
             txt_reporte_codigo.CssClass = "txt_formulario"
@@ -196,16 +196,16 @@ Public Class controles_seg_rep_reporte
 
             If m_bol_registroEditable Then
                 If Me.a_int_idRegistroSeleccionado = 0 AndAlso Me.a_bln_puedeCrear Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf Me.a_int_idRegistroSeleccionado > 0 AndAlso Me.a_bln_puedeEditar Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Visualizacion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
                 ' Records that are not editable always open read-only, whatever the user's
                 ' permissions are.
-                Me.a_enu_estadoFormulario = enu_estadoFormulario.Visualizacion
+                Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
 
         End If
@@ -272,7 +272,7 @@ Public Class controles_seg_rep_reporte
 
             'En el guardado se debe tener en cuenta, ademas del ingreso en la tabla, los posibles ingresos en las tablas intermedias
             'cuando se esta duplicando un registro
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 ' When duplicating, rows in intermediate tables are copied from
                 ' a_int_idRegistroDuplicar to the newly inserted id.
                 samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("rep_reporte", Me.a_int_idRegistroDuplicar, v_obj_datosReporte.a_int_id, f_int_usuarioActual, f_str_empresaActual("rep_reporte"), f_str_licencia(True))
@@ -339,14 +339,14 @@ Public Class controles_seg_rep_reporte
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' Saving happens only in Edicion or Duplicar. Busqueda sends the filter to the grid, and
         ' Visualizacion does nothing.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             ' The grid is refreshed only after s_guardarFormulario returns without throwing.
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             'como el boton se encuentra dentro de un panel con ud update, para actualizarlo se debe buscar el componente de busqueda
             'que tambien esta contenido y lanzar la actualizacion 
             CType(Me.Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' The filter string travels as the CommandArgument of the "ActualizaGrilla" command.
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
         End If

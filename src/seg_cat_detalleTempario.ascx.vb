@@ -92,8 +92,8 @@ Public Class controles_seg_cat_detalleTempario
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' Editar and Duplicar both save. Buscar only passes the filter to the grid. Seleccionar
         ' does nothing on click.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar _
-            Or Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo _
+            Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
             ' If saving throws, the grid refresh and the bar update below do not run.
             s_guardarFormulario()
@@ -102,7 +102,7 @@ Public Class controles_seg_cat_detalleTempario
             ' FindControl returns Nothing and Update throws.
             DirectCast(Me.Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
 
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             Me.OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
 
 
@@ -154,7 +154,7 @@ Public Class controles_seg_cat_detalleTempario
         MyBase.s_cambiarEstadoControles()
 
         ' Seleccionar hides the range boxes and switches every input to its "_blo" class.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Seleccionar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
 
             txt_detalleTempario.CssClass = "txt_formulario_blo"
@@ -174,7 +174,7 @@ Public Class controles_seg_cat_detalleTempario
 
         ' Buscar clears the loaded values first, so a shown record does not become filter
         ' criteria. It also shows the "to" boxes used as range upper bounds.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             s_limpiarControles()
             s_mostrarControlesBusqueda()
 
@@ -194,8 +194,8 @@ Public Class controles_seg_cat_detalleTempario
         End If
 
         ' Editar and Duplicar share one look. The advanced searches get an empty class.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar _
-            Or Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo _
+            Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
             s_ocultarControlesBusqueda()
 
@@ -312,14 +312,14 @@ Public Class controles_seg_cat_detalleTempario
             ' with the matching permission.
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Seleccionar
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoFormulario = enu_estadoFormulario.Seleccionar
+                Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
 
 
@@ -387,7 +387,7 @@ Public Class controles_seg_cat_detalleTempario
 
             ' Must come after the insert, because the copied intermediate-table rows point from
             ' a_int_idRegistroDuplicar to the new id.
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 'Duplicar todos los registros de la tabla intermedia
                 Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_detalleTempario", a_int_idRegistroDuplicar, cat_detalleTempario.a_int_id, _
                                                         samm_web.web.f_int_usuarioActual(), _

@@ -26,12 +26,12 @@ Partial Class controles_seg_cat_marca
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As ImageClickEventArgs) Handles imbGuardar.Click
         ' The button saves in the Nuevo and NuevoDuplicar states and searches in Buscar. In other
         ' states a click does nothing.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.NuevoDuplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             Me.OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' The master page must hold an UpdatePanel named upp_barra, or this line throws.
             CType(Me.Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             Me.OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", Me.f_str_obtenerFiltro()))
         End If
     End Sub
@@ -60,13 +60,13 @@ Partial Class controles_seg_cat_marca
 
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Inhabilitado Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             txt_marca.CssClass = "txt_formulario_blo"
             txt_marca_codigo.CssClass = "txt_formulario_blo"
             bus_tercero_fabricante.CssClass = "_blo"
         End If
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' Entering search mode clears the fields so the filter starts empty.
             s_limpiarControles()
             s_mostrarControlesBusqueda()
@@ -74,7 +74,7 @@ Partial Class controles_seg_cat_marca
             txt_marca_codigo.CssClass = "txt_formulario_bus"
             bus_tercero_fabricante.CssClass = "_bus"
         End If
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.NuevoDuplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             txt_marca.CssClass = "txt_formulario"
             txt_marca_codigo.CssClass = "txt_formulario"
@@ -117,14 +117,14 @@ Partial Class controles_seg_cat_marca
             End If
             If m_bol_registroEditable Then
                 If (Me.a_int_idRegistroSeleccionado = 0 AndAlso Me.a_bln_puedeCrear) Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Nuevo
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf (Me.a_int_idRegistroSeleccionado > 0 AndAlso Me.a_bln_puedeEditar) Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Nuevo
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Inhabilitado
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoFormulario = enu_estadoFormulario.Inhabilitado
+                Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         End If
     End Sub
@@ -144,7 +144,7 @@ Partial Class controles_seg_cat_marca
         ' An id of 0 means a new record and is inserted; any other id is updated.
         If Me.a_int_idRegistroSeleccionado = 0 Then
             mensaje = objRegistro.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
-            If a_enu_estadoFormulario = enu_estadoFormulario.NuevoDuplicar Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 ' This must run after the insert because it needs the new record's id in
                 ' objRegistro.a_int_id. It copies intermediate rows from the duplicated record
                 ' onto the new one.

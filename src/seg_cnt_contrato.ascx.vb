@@ -31,13 +31,13 @@ Partial Class controles_seg_cnt_contrato
 
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         'GUARDAR CAMBIOS DEL FORMULARIO
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicado Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             Me.OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' The master page must hold an UpdatePanel with id "upp_barra". Otherwise the cast
             ' gives Nothing and Update throws.
             CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             'GENERA EL EVENTO PARA QUE LA GRILLA MUESTRE LOS DATOS FILTRADOS
             Me.OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
         End If
@@ -114,7 +114,7 @@ Partial Class controles_seg_cnt_contrato
         'HABILITAR O INHABILITAR CONTROLES
         MyBase.s_cambiarEstadoControles()
         'CAMBIAR ESTADO DE LOS CONTROLES EN FUNCION DEL ESTADO DEL FORMULARIO
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Consulta Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             'LOS CONTROLES SON DE SOLO LECTURA
 
             s_ocultarControlesBusqueda()
@@ -144,7 +144,7 @@ Partial Class controles_seg_cnt_contrato
             bus_tipoContrato.CssClass = "_blo"
             bus_tercero_servicio.CssClass = "_blo"
 
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             'MOSTRAR CONTROLES EXTRA DE BÚSQUEDA
             s_limpiarControles()
             s_mostrarControlesBusqueda()
@@ -180,7 +180,7 @@ Partial Class controles_seg_cnt_contrato
             fec_fechaFin_ff.a_bln_obligatorio = False
 
 
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.Duplicado Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             'LOS CONTROLES SON EDITABLES
 
             s_ocultarControlesBusqueda()
@@ -301,14 +301,14 @@ Partial Class controles_seg_cnt_contrato
         'verificar si el registro es editable
         If (m_bol_registroEditable) Then
             If (a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear) Then
-                a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                a_enu_estadoFormulario = enu_estadoFormulario.nuevo
             ElseIf (a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar) Then
-                a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                a_enu_estadoFormulario = enu_estadoFormulario.nuevo
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.Consulta
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         Else
-            a_enu_estadoFormulario = enu_estadoFormulario.Consulta
+            a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
         End If
 
     End Sub
@@ -390,7 +390,7 @@ Partial Class controles_seg_cnt_contrato
                 str_error = reg.f_strInsertar(f_str_licencia(True), f_str_empresaActual(), Nothing)
                 ' Copies the intermediate-table rows of the source record to the new one. It must
                 ' follow the insert because it needs reg.a_int_id.
-                If a_enu_estadoFormulario = enu_estadoFormulario.Duplicado Then
+                If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                     f_str_duplicarRegistroEnIntermedias("cnt_contrato", a_int_idRegistroDuplicar, reg.a_int_id,
                                                         f_int_usuarioActual(), f_str_empresaActual("cnt_contrato"), f_str_licencia(True))
                 End If

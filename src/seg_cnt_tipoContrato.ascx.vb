@@ -17,7 +17,7 @@ Partial Class controles_seg_cnt_tipoContrato
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
 
         'Guardar
-        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicado Then
+        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
             'Si hay que guardar el registro, guardamos y actualizamos la fila en el formulario
             s_guardarFormulario()
@@ -28,7 +28,7 @@ Partial Class controles_seg_cnt_tipoContrato
             'Actualizamos el panel de barra
             DirectCast(Page.Master.FindControl("upp_barra"), System.Web.UI.UpdatePanel).Update()
 
-        ElseIf Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busquedaregistros Then
+        ElseIf Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
 
             ' In search mode the save button applies the filter to the grid instead of saving.
             OnActualizaGrilla(New System.Web.UI.WebControls.CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
@@ -59,7 +59,7 @@ Partial Class controles_seg_cnt_tipoContrato
         MyBase.s_cambiarEstadoControles()
 
         'Formulario en modo vista
-        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.vista Then
+        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion Then
 
             s_ocultarControlesBusqueda()
 
@@ -68,7 +68,7 @@ Partial Class controles_seg_cnt_tipoContrato
         End If
 
         'Formulario en modo busqueda
-        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busquedaregistros Then
+        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
 
             ' Search starts with empty fields, so the filter holds only what the user types.
             s_limpiarControles() 'Borra los datos de los controles
@@ -79,7 +79,7 @@ Partial Class controles_seg_cnt_tipoContrato
         End If
 
         'Formulario en modo edicion
-        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicado Then
+        If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
             s_ocultarControlesBusqueda()
 
@@ -130,10 +130,10 @@ Partial Class controles_seg_cnt_tipoContrato
                 ElseIf Me.a_int_idRegistroSeleccionado > 0 And a_bln_puedeEditar Then
                     Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.vista
+                    Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.vista
+                Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
             End If
 
         End If
@@ -152,7 +152,7 @@ Partial Class controles_seg_cnt_tipoContrato
 
             ' Copying the intermediate tables must follow the insert, because it needs the id of
             ' the new row as the target.
-            If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicado Then
+            If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
                 samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cnt_tipoContrato", Me.a_int_idRegistroDuplicar, l_cnt_tipoContrato.a_int_id, samm_web.web.f_int_usuarioActual(), samm_web.web.f_str_empresaActual("cnt_tipoContrato"), samm_web.web.f_str_licencia(True))
             End If
         Else

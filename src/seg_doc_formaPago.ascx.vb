@@ -32,8 +32,8 @@ Partial Class controles_seg_doc_formaPago
         ' lock mode it does nothing.
         Select Case a_enu_estadoFormulario
 
-            Case Is = samm_logica.enu_estadoFormulario.enu_edicion, _
-                      samm_logica.enu_estadoFormulario.enu_duplicar
+            Case Is = samm_logica.enu_estadoFormulario.nuevo, _
+                      samm_logica.enu_estadoFormulario.duplicar
 
                 s_guardarFormulario()
 
@@ -45,7 +45,7 @@ Partial Class controles_seg_doc_formaPago
                 ' doesn't, this line throws NullReferenceException.
                 CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
 
-            Case Is = samm_logica.enu_estadoFormulario.enu_busqueda
+            Case Is = samm_logica.enu_estadoFormulario.busqueda
 
                 OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
 
@@ -97,7 +97,7 @@ Partial Class controles_seg_doc_formaPago
         ' The base class runs first, then each mode sets its own CSS classes over it.
         MyBase.s_cambiarEstadoControles()
 
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_bloqueo Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion Then
 
             s_ocultarControlesBusqueda()
 
@@ -108,7 +108,7 @@ Partial Class controles_seg_doc_formaPago
 
         End If
 
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_busqueda Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.busqueda Then
 
             ' Search mode starts with empty fields, so the first filter matches all rows.
             s_limpiarControles()
@@ -122,8 +122,8 @@ Partial Class controles_seg_doc_formaPago
 
         End If
 
-        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_edicion Or _
-           a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_duplicar Then
+        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo Or _
+           a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
             s_ocultarControlesBusqueda()
 
@@ -205,21 +205,21 @@ Partial Class controles_seg_doc_formaPago
 
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
                     'se trata de un registro nuevo
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_edicion
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
 
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
                     'es un registro ya existente para editar
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_edicion
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
 
                 Else
                     'es un registro ya existente pero para consultar
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_bloqueo
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
 
                 End If
 
             Else
                 'es un registro ya existente pero para consultar
-                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_bloqueo
+                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
 
             End If
 
@@ -266,7 +266,7 @@ Partial Class controles_seg_doc_formaPago
 
             ' Copying the intermediate rows needs the new id that the insert has just set, so it
             ' must stay after the insert.
-            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.enu_duplicar Then
+            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
                 samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_formaPago", _
                                                                            a_int_idRegistroDuplicar, _

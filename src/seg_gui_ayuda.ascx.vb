@@ -19,12 +19,12 @@ Partial Class controles_seg_gui_ayuda
     End Sub
 
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As ImageClickEventArgs) Handles imbGuardar.Click
-        If a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or a_enu_estadoFormulario = enu_estadoFormulario.Duplicando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' The master page must contain an UpdatePanel named upp_barra.
             CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
         End If
     End Sub
@@ -47,7 +47,7 @@ Partial Class controles_seg_gui_ayuda
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
 
-        If a_enu_estadoFormulario = enu_estadoFormulario.SoloLectura Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
 
             s_ocultarControlesBusqueda()
             s_quitarPropiedadesEdicion()
@@ -60,7 +60,7 @@ Partial Class controles_seg_gui_ayuda
 
         End If
 
-        If a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
 
             ' Fields are cleared so values from the last record don't become search conditions.
             s_limpiarControles()
@@ -74,8 +74,8 @@ Partial Class controles_seg_gui_ayuda
 
         End If
 
-        If a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or
-          a_enu_estadoFormulario = enu_estadoFormulario.Duplicando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or
+          a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
             s_ocultarControlesBusqueda()
             s_controlesEdicion()
@@ -129,14 +129,14 @@ Partial Class controles_seg_gui_ayuda
             'Establecemos el estado del formulario
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear = True Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar = True Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.SoloLectura
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.SoloLectura
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         End If
 
@@ -158,7 +158,7 @@ Partial Class controles_seg_gui_ayuda
 
             ' This must run after the insert, because it copies the intermediate rows of
             ' a_int_idRegistroDuplicar onto the id the insert just set.
-            If a_enu_estadoFormulario = enu_estadoFormulario.Duplicando Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("gui_ayuda", a_int_idRegistroDuplicar, _ayuda.a_int_id,
                                                                            samm_web.web.f_int_usuarioActual, samm_web.web.f_str_empresaActual("gui_ayuda"),
                                                                            samm_web.web.f_str_licencia(True))

@@ -150,7 +150,7 @@ Partial Public Class controles_seg_lic_parametro
             txt_parametro_codigo.CssClass = "txt_formulario_blo"
             txt_descripcion.CssClass = "txt_formulario_blo"
         End If
-        If a_enu_estadoFormulario = enu_estadoFormulario.buscar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' Entering the search state clears the fields, so the first filter built has no
             ' leftover values from the last record.
             s_limpiarControles()
@@ -159,7 +159,7 @@ Partial Public Class controles_seg_lic_parametro
             txt_parametro_codigo.CssClass = "txt_formulario_bus"
             txt_descripcion.CssClass = "txt_formulario_bus"
         End If
-        If a_enu_estadoFormulario = enu_estadoFormulario.edicion Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             txt_parametro.CssClass = "txt_formulario"
             txt_parametro_codigo.CssClass = "txt_formulario"
@@ -241,9 +241,9 @@ Partial Public Class controles_seg_lic_parametro
             ' matching create or edit right. Otherwise it gets the visualizacion state.
             If (m_bol_registroEditable) Then
                 If (a_int_idRegistroSeleccionado = 0 And a_bln_puedeCrear) Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.edicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf (a_int_idRegistroSeleccionado > 0 And a_bln_puedeEditar) Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.edicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
                     'Poner el formulario en modo de visualización cuando el usuario
                     'no tenga privilegios de creación y/o edición

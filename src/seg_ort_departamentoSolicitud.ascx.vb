@@ -26,14 +26,14 @@ Partial Class controles_seg_ort_departamentoSolicitud
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' Saving runs only in Editar or DuplicarN. Buscar sends the built filter to the grid
         ' instead, and Leer does nothing.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar Or Me.a_enu_estadoFormulario = enu_estadoFormulario.DuplicarN Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             Me.OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' The master page must hold an UpdatePanel with the ID upp_barra, or the cast yields
             ' Nothing and Update throws.
             CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
         Else
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+            If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
                 Me.OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
             End If
         End If
@@ -57,13 +57,13 @@ Partial Class controles_seg_ort_departamentoSolicitud
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
 
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Leer Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             txt_departamentoSolicitud.CssClass = "txt_formulario_blo"
             txt_departamentoSolicitud_codigo.CssClass = "txt_formulario_blo"
             rbl_recibeSolicitudes.CssClass = "rbl_blo"
         End If
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Buscar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' Fields are cleared on entering Buscar so values from the last record don't turn into
             ' filter terms.
             s_limpiarControles()
@@ -72,7 +72,7 @@ Partial Class controles_seg_ort_departamentoSolicitud
             txt_departamentoSolicitud_codigo.CssClass = "txt_formulario_bus"
             rbl_recibeSolicitudes.CssClass = "rbl_bus"
         End If
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar Or Me.a_enu_estadoFormulario = enu_estadoFormulario.DuplicarN Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             txt_departamentoSolicitud.CssClass = "txt_formulario"
             txt_departamentoSolicitud_codigo.CssClass = "txt_formulario"
@@ -117,14 +117,14 @@ Partial Class controles_seg_ort_departamentoSolicitud
             ' matching permission. Otherwise it stays read-only.
             If m_bol_registroEditable Then
                 If Me.a_int_idRegistroSeleccionado = 0 AndAlso Me.a_bln_puedeCrear Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf Me.a_int_idRegistroSeleccionado > 0 AndAlso Me.a_bln_puedeEditar Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Editar
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.Leer
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoFormulario = enu_estadoFormulario.Leer
+                Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         End If
     End Sub
@@ -152,7 +152,7 @@ Partial Class controles_seg_ort_departamentoSolicitud
 
             ' This needs a_int_id filled in by f_strInsertar, because the linked rows of
             ' a_int_idRegistroDuplicar are copied to that new id.
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.DuplicarN Then
+            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 Aplicacion.f_str_duplicarRegistroEnIntermedias( _
                     "ort_departamentoSolicitud", _
                     Me.a_int_idRegistroDuplicar, _

@@ -27,13 +27,13 @@ Partial Public Class controles_seg_seg_perfil
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
         ' The same button saves in Edicion or Duplicar and runs the search in Busqueda. Other
         ' states do nothing.
-        If a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' The master page's upp_barra panel is refreshed so the bar reflects the saved record.
             CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
 
-        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", Me.f_str_obtenerFiltro()))
 
         End If
@@ -69,7 +69,7 @@ Partial Public Class controles_seg_seg_perfil
     Protected Overrides Sub s_cambiarEstadoControles()
         ' The base class changes its state first, and the field styles are then applied on top.
         MyBase.s_cambiarEstadoControles()
-        If a_enu_estadoFormulario = enu_estadoFormulario.Lectura Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             txt_perfil.CssClass = "txt_formulario_blo"
             txt_perfil_codigo.CssClass = "txt_formulario_blo"
@@ -79,7 +79,7 @@ Partial Public Class controles_seg_seg_perfil
             rbl_paraProveedor.CssClass = "rbl_blo"
 
         Else
-            If a_enu_estadoFormulario = enu_estadoFormulario.Busqueda Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
                 ' The fields are cleared first so a search starts with an empty filter.
                 s_limpiarControles()
                 s_mostrarControlesBusqueda()
@@ -96,7 +96,7 @@ Partial Public Class controles_seg_seg_perfil
 
             End If
 
-            If a_enu_estadoFormulario = enu_estadoFormulario.Edicion Or a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 s_ocultarControlesBusqueda()
                 txt_perfil.CssClass = "txt_formulario"
                 txt_perfil_codigo.CssClass = "txt_formulario"
@@ -108,7 +108,7 @@ Partial Public Class controles_seg_seg_perfil
                 ' A duplicate or a new record unlocks the customer and supplier choice. An
                 ' existing record keeps the Enabled state that s_enlazar set from its linked
                 ' users.
-                If a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Or a_int_idRegistroSeleccionado = 0 Then
+                If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Or a_int_idRegistroSeleccionado = 0 Then
                     rbl_paraCliente.Enabled = True
                     rbl_paraProveedor.Enabled = True
                 End If
@@ -184,15 +184,15 @@ Partial Public Class controles_seg_seg_perfil
             ' permission is held. Otherwise it opens in Lectura.
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Edicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.Lectura
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
 
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.Lectura
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
 
             'si el perfil tiene usuarios enlazados no se podra modificar el campo para cliente o para proveedor
@@ -238,7 +238,7 @@ Partial Public Class controles_seg_seg_perfil
             strError = l_obj_seg_perfil.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
             ' A duplicate is inserted as a new record, and then its intermediate-table rows are
             ' copied from a_int_idRegistroDuplicar to the new id.
-            If a_enu_estadoFormulario = enu_estadoFormulario.Duplicar Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 f_str_duplicarRegistroEnIntermedias("seg_perfil", a_int_idRegistroDuplicar, l_obj_seg_perfil.a_int_id, f_int_usuarioActual, f_str_empresaActual("seg_perfil"), f_str_licencia(True))
             End If
         Else

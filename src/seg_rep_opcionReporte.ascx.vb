@@ -40,12 +40,12 @@ Partial Class controles_seg_rep_opcionReporte
         ' In either add state the button saves, refreshes the grid and updates the master page's
         ' "upp_barra" panel. In search mode it only sends the filter to the grid. Any other state
         ' does nothing.
-        If (a_enu_estadoFormulario = enu_estadoFormulario.EnAdicion Or a_enu_estadoFormulario = enu_estadoFormulario.EnAdicionDesdeBusqueda) Then
+        If (a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
             s_guardarFormulario()
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             ' The master page must contain an UpdatePanel named "upp_barra", or this line throws.
             DirectCast(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf (a_enu_estadoFormulario = enu_estadoFormulario.EnBusqueda) Then
+        ElseIf (a_enu_estadoFormulario = enu_estadoFormulario.busqueda) Then
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
         End If
     End Sub
@@ -73,19 +73,19 @@ Partial Class controles_seg_rep_opcionReporte
     Protected Overrides Sub s_cambiarEstadoControles()
         ' The base state handling runs first, then each state sets its own text box CSS class.
         MyBase.s_cambiarEstadoControles()
-        If (a_enu_estadoFormulario = enu_estadoFormulario.EnVisualizacion) Then
+        If (a_enu_estadoFormulario = enu_estadoFormulario.visualizacion) Then
              s_ocultarControlesBusqueda()
              txt_opcionReporte.CssClass = "txt_formulario_blo"
              txt_opcionReporte_codigo.CssClass = "txt_formulario_blo"
         End If
-        If (a_enu_estadoFormulario = enu_estadoFormulario.EnBusqueda) Then
+        If (a_enu_estadoFormulario = enu_estadoFormulario.busqueda) Then
              ' Entering search clears both fields, so the filter starts as "1=1".
              s_limpiarControles()
              s_mostrarControlesBusqueda()
              txt_opcionReporte.CssClass = "txt_formulario_bus"
              txt_opcionReporte_codigo.CssClass = "txt_formulario_bus"
         End If
-        If (a_enu_estadoFormulario = enu_estadoFormulario.EnAdicion Or a_enu_estadoFormulario = enu_estadoFormulario.EnAdicionDesdeBusqueda) Then
+        If (a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
              s_ocultarControlesBusqueda()
              txt_opcionReporte.CssClass = "txt_formulario"
              txt_opcionReporte_codigo.CssClass = "txt_formulario"
@@ -122,14 +122,14 @@ Partial Class controles_seg_rep_opcionReporte
             txt_opcionReporte_codigo.Text = l_ins_opcionReporte.a_str_opcionReporte_codigo
             If (m_bol_registroEditable) Then
                 If (a_int_idRegistroSeleccionado = 0 And a_bln_puedeCrear) Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.EnAdicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf (a_int_idRegistroSeleccionado > 0 And a_bln_puedeEditar) Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.EnAdicion
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.EnVisualizacion
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.EnVisualizacion
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         End If
     End Sub
@@ -150,7 +150,7 @@ Partial Class controles_seg_rep_opcionReporte
             l_str_error = l_ins_opcionReporte.f_strInsertar(samm_web.web.f_str_licencia(True), samm_web.web.f_str_empresaActual, Nothing)
             ' This needs the id assigned by f_strInsertar, so it must stay after the insert. It
             ' passes the source id a_int_idRegistroDuplicar and the new id.
-            If (a_enu_estadoFormulario = enu_estadoFormulario.EnAdicionDesdeBusqueda) Then
+            If (a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
                 Call f_str_duplicarRegistroEnIntermedias("rep_opcionReporte", a_int_idRegistroDuplicar, l_ins_opcionReporte.a_int_id, samm_web.web.f_int_usuarioActual, samm_web.web.f_str_empresaActual("rep_opcionReporte"), samm_web.web.f_str_licencia(True))
             End If
         Else

@@ -22,13 +22,13 @@ Public Partial Class controles_seg_seg_sesion
 
 #Region "Eventos de los controles"
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
-        If a_enu_estadoFormulario = enu_estadoFormulario.adicionando Or a_enu_estadoFormulario = enu_estadoFormulario.duplicando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             ' The grid is refreshed only after the save succeeds. A save error throws before
             ' this line, so the grid and the master bar stay unchanged.
             OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
-        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.buscando Then
+        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' In search mode the save button applies the filter built from the fields instead
             ' of saving. In the other states a click does nothing.
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
@@ -55,21 +55,21 @@ Public Partial Class controles_seg_seg_sesion
 
         ' The base state handling runs first, then each state sets the field style. Only
         ' search clears the fields. Any other state leaves the controls untouched.
-        If a_enu_estadoFormulario = enu_estadoFormulario.solo_lectura Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             txt_sesion.CssClass = "txt_formulario_blo"
             txt_sesion_codigo.CssClass = "txt_formulario_blo"
             Exit Sub
         End If
 
-        If a_enu_estadoFormulario = enu_estadoFormulario.buscando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             s_limpiarControles()
             s_mostrarControlesBusqueda()
             txt_sesion.CssClass = "txt_formulario_bus"
             txt_sesion_codigo.CssClass = "txt_formulario_bus"
             Exit Sub
         End If
-        If a_enu_estadoFormulario = enu_estadoFormulario.adicionando Or a_enu_estadoFormulario = enu_estadoFormulario.duplicando Then
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             txt_sesion.CssClass = "txt_formulario"
             txt_sesion_codigo.CssClass = "txt_formulario"
@@ -113,14 +113,14 @@ Public Partial Class controles_seg_seg_sesion
         ' permission. Otherwise it is read-only.
         If m_bol_registroEditable Then
             If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                a_enu_estadoFormulario = enu_estadoFormulario.adicionando
+                a_enu_estadoFormulario = enu_estadoFormulario.nuevo
             ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                a_enu_estadoFormulario = enu_estadoFormulario.adicionando
+                a_enu_estadoFormulario = enu_estadoFormulario.nuevo
             Else
-                a_enu_estadoFormulario = enu_estadoFormulario.solo_lectura
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
         Else
-            a_enu_estadoFormulario = enu_estadoFormulario.solo_lectura
+            a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
         End If
     End Sub
 
@@ -136,7 +136,7 @@ Public Partial Class controles_seg_seg_sesion
         If a_int_idRegistroSeleccionado = 0 Then
             strError = lo.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
 
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicando Then
+            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 'Duplicar las relaciones en las tablas intermedias
                 samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("seg_sesion", a_int_idRegistroDuplicar, lo.a_int_id, f_int_usuarioActual, f_str_empresaActual("seg_sesion"), f_str_licencia(True))
             End If

@@ -29,7 +29,7 @@ Partial Class controles_seg_tax_nivelTax
     Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
 
         'Se pregunta si se está creando o editando
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.Editando Or Me.a_enu_estadoFormulario = enu_estadoFormulario.Creando Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
             'Se guardan los datos del formulario.
             If f_str_validarDatos() = "" Then
@@ -37,7 +37,7 @@ Partial Class controles_seg_tax_nivelTax
                 Me.OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
             End If
 
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.Buscando Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             'Se actualiza la grilla
             Me.OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
 
@@ -88,7 +88,7 @@ Partial Class controles_seg_tax_nivelTax
         MyBase.s_cambiarEstadoControles()
         'Se pregunta por el estado del formulario
         Select Case a_enu_estadoFormulario
-            Case enu_estadoFormulario.Detalle
+            Case enu_estadoFormulario.visualizacion
 
                 'Se ocultan los controles de búsqueda
                 Call s_ocultarControlesBusqueda()
@@ -106,7 +106,7 @@ Partial Class controles_seg_tax_nivelTax
                     Me.txt_tabla.Text = Me.txt_tabla.Text.Replace("view_", "")
                 End If
 
-            Case enu_estadoFormulario.Buscando
+            Case enu_estadoFormulario.busqueda
 
                 'Se limpian el formulario
                 Call s_limpiarControles()
@@ -127,7 +127,7 @@ Partial Class controles_seg_tax_nivelTax
                     Me.txt_tabla.Text = Me.txt_tabla.Text.Replace("view_", "")
                 End If
 
-            Case enu_estadoFormulario.Creando, enu_estadoFormulario.Editando
+            Case enu_estadoFormulario.duplicar, enu_estadoFormulario.nuevo
 
                 'Se ocultan los controles de búsqueda
                 Call s_ocultarControlesBusqueda()
@@ -215,15 +215,15 @@ Partial Class controles_seg_tax_nivelTax
             'Si el registro es editable y puede crear o editar se señala como Editando
             If m_bol_registroEditable Then
                 If (a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear) Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Editando
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf (a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar) Then
-                    a_enu_estadoFormulario = enu_estadoFormulario.Editando
+                    a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = enu_estadoFormulario.Detalle
+                    a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
                 'Si el registro NO es editable se señala como Detalle
-                a_enu_estadoFormulario = enu_estadoFormulario.Detalle
+                a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
 
         End If
@@ -249,7 +249,7 @@ Partial Class controles_seg_tax_nivelTax
         If a_int_idRegistroSeleccionado = 0 Then
             l_str_error = l_tax_nivelTax.f_strInsertar(Web.f_str_licencia(True), Web.f_str_empresaActual(), Nothing)
             'Si el estado del formulario es Creando se replican los datos de las tablas intermedias
-            If (a_enu_estadoFormulario = enu_estadoFormulario.Creando) Then
+            If (a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
                 Aplicacion.f_str_duplicarRegistroEnIntermedias("tax_nivelTax", a_int_idRegistroDuplicar, l_tax_nivelTax.a_int_id, Web.f_int_usuarioActual, Web.f_str_empresaActual("tax_nivelTax"), Web.f_str_licencia(True))
             End If
         Else

@@ -42,7 +42,7 @@ Partial Public Class controles_seg_ter_tercero
         ' Saving happens only in the new and duplicate states, and editing an existing record also
         ' uses nuevoRegistro. In the search state the same button sends the filter to the grid
         ' instead.
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevoRegistro Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_guardarFormulario()
             ' An empty message means the NIT check passed. Other failures throw inside
             ' s_guardarFormulario and never reach here.
@@ -52,7 +52,7 @@ Partial Public Class controles_seg_ter_tercero
                 ' explicitly after a save.
                 CType(Me.Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
             End If
-        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busquedaRegistro Then
+        ElseIf Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
         End If
     End Sub
@@ -103,7 +103,7 @@ Partial Public Class controles_seg_ter_tercero
         If a_int_idRegistroSeleccionado > 0 Then
             tr_crearDocumento.Attributes("style") = "display:none"
         End If
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busquedaRegistro Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             tr_crearDocumento.Attributes("style") = "display:none"
         End If
 
@@ -196,7 +196,7 @@ Partial Public Class controles_seg_ter_tercero
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
 
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.consultaRegistro Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then
             s_ocultarControlesBusqueda()
             txt_tercero.CssClass = "txt_formulario_blo"
             txt_tercero_codigo.CssClass = "txt_formulario_blo"
@@ -230,7 +230,7 @@ Partial Public Class controles_seg_ter_tercero
             bus_formaPago.Visible = True
         End If
 
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busquedaRegistro Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
             ' Controls are cleared before searching so that values of the last record do not
             ' become filter criteria.
             s_limpiarControles()
@@ -270,7 +270,7 @@ Partial Public Class controles_seg_ter_tercero
 
         ' In the new and duplicate states, the supplier-only fields are hidden unless
         ' rbl_esProveedor is already "1".
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevoRegistro Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             s_ocultarControlesBusqueda()
             lbl_fechaEntrega.Visible = False
             txt_fechaEntrega.Visible = False
@@ -491,14 +491,14 @@ Partial Public Class controles_seg_ter_tercero
             ' instead of inserting.
             If m_bol_registroEditable Then
                 If a_int_idRegistroSeleccionado = 0 AndAlso Me.a_bln_puedeCrear Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevoRegistro
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso Me.a_bln_puedeEditar Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevoRegistro
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.consultaRegistro
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoFormulario = enu_estadoFormulario.consultaRegistro
+                Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
 
             '' ocultar la creación de la cotización ya que es una nueva creación 
@@ -1174,7 +1174,7 @@ Partial Public Class controles_seg_ter_tercero
     Protected Sub rbl_esProveedor_SelectedIndexChanged(sender As Object, e As EventArgs) Handles rbl_esProveedor.SelectedIndexChanged
 
         'FECHA ENTREGA PROGRAMADA AL MOMENTO DE CREAR
-        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevoRegistro Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+        If Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
             If CDbl(rbl_esProveedor.SelectedValue) = 1 Then
                 lbl_fechaEntrega.Visible = True
                 txt_fechaEntrega.Visible = True

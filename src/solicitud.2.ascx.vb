@@ -154,16 +154,16 @@ Partial Public Class controles_seg_doc_documento_solicitud
                 ' which is greater than zero. So only the edit permission decides between
                 ' pruebaConErrores and lectura.
                 If a_int_idRegistroSeleccionado = 0 AndAlso a_bln_puedeCrear Then
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.pruebaConErrores
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
                 ElseIf a_int_idRegistroSeleccionado > 0 AndAlso a_bln_puedeEditar Then
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.pruebaConErrores
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.nuevo
                 Else
-                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.lectura
+                    a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
                 End If
             Else
                 ' A record that is not editable always opens read-only, whatever the user's
                 ' permissions.
-                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.lectura
+                a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.visualizacion
             End If
 
             'Logica posterior

@@ -23,11 +23,11 @@ Partial Public Class controles_seg_ter_sector
 
         ' Only the edit and copy-insert states save; search refreshes the grid with the filter,
         ' and any other state ignores the click.
-        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.EnEdicion Or Me.a_enu_estadoFormulario = enu_estadoFormulario.EnInsercionCopia) Then
+        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
 
             s_guardarFormulario()
             Me.OnActualizaGrilla(New CommandEventArgs("guardarRegistro", ""))
-        ElseIf (Me.a_enu_estadoFormulario = enu_estadoFormulario.EnBusqueda) Then
+        ElseIf (Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda) Then
             Me.OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", Me.f_str_obtenerFiltro))
         End If
 
@@ -58,7 +58,7 @@ Partial Public Class controles_seg_ter_sector
     Protected Overrides Sub s_cambiarEstadoControles()
         MyBase.s_cambiarEstadoControles()
 
-        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.EnEdicionConsulta) Then
+        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion) Then
             Me.s_ocultarControlesBusqueda()
             Me.txt_sector.CssClass = "txt_formulario_blo"
             Me.txt_sector_codigo.CssClass = "txt_formulario_blo"
@@ -66,14 +66,14 @@ Partial Public Class controles_seg_ter_sector
 
         ' Boxes are cleared first so values of the last viewed record don't become search
         ' criteria.
-        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.EnBusqueda) Then
+        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.busqueda) Then
             Me.s_limpiarControles()
             Me.s_mostrarControlesBusqueda()
             Me.txt_sector.CssClass = "txt_formulario_bus"
             Me.txt_sector_codigo.CssClass = "txt_formulario_bus"
         End If
 
-        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.EnEdicion) Then
+        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo) Then
             Me.s_ocultarControlesBusqueda()
             Me.txt_sector.CssClass = "txt_formulario"
             Me.txt_sector_codigo.CssClass = "txt_formulario"
@@ -118,15 +118,15 @@ Partial Public Class controles_seg_ter_sector
             ' permission; otherwise it is shown read-only.
             If m_bol_registroEditable Then
                 If (Me.a_int_idRegistroSeleccionado = 0 AndAlso Me.a_bln_puedeCrear = True) Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.EnEdicion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
 
                 ElseIf (Me.a_int_idRegistroSeleccionado > 0 AndAlso Me.a_bln_puedeEditar = True) Then
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.EnEdicion
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo
                 Else
-                    Me.a_enu_estadoFormulario = enu_estadoFormulario.EnEdicionConsulta
+                    Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
                 End If
             Else
-                Me.a_enu_estadoFormulario = enu_estadoFormulario.EnEdicionConsulta
+                Me.a_enu_estadoFormulario = enu_estadoFormulario.visualizacion
             End If
 
         End If

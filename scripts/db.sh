@@ -1,10 +1,11 @@
 #!/bin/bash
 # Starts the project's own MariaDB (data folder run/db, 127.0.0.1:33061, database samm, user samm).
 # On first start it creates the data folder and loads db/*.sql in name order.
+# SAMM_DB_NAME names another database on the same server (default samm).
 # `bash scripts/db.sh reset` drops the database and loads db/*.sql again; `bash scripts/db.sh stop` stops it.
 set -e
 ROOT="$(cd "$(dirname "$0")/.." && pwd)"
-RUN="$ROOT/run"; DATA="$RUN/db"; SOCK="$RUN/mariadb.sock"; PORT=33061
+RUN="$ROOT/run"; DATA="$RUN/db"; SOCK="$RUN/mariadb.sock"; PORT=33061; DB=${SAMM_DB_NAME:-samm}
 mkdir -p "$RUN"
 cli() { mariadb --socket="$SOCK" -uroot "$@"; }
 if [ "$1" = "stop" ]; then
@@ -24,13 +25,13 @@ if ! cli -e "select 1" >/dev/null 2>&1; then
   for i in $(seq 1 60); do cli -e "select 1" >/dev/null 2>&1 && break; sleep 0.5; done
 fi
 load() {
-  cli -e "DROP DATABASE IF EXISTS samm; CREATE DATABASE samm CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci;
+  cli -e "DROP DATABASE IF EXISTS $DB; CREATE DATABASE $DB CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci;
     CREATE USER IF NOT EXISTS 'samm'@'127.0.0.1' IDENTIFIED BY 'samm'; CREATE USER IF NOT EXISTS 'samm'@'localhost' IDENTIFIED BY 'samm';
-    GRANT ALL ON samm.* TO 'samm'@'127.0.0.1'; GRANT ALL ON samm.* TO 'samm'@'localhost'; GRANT SELECT ON mysql.* TO 'samm'@'127.0.0.1';"
+    GRANT ALL ON $DB.* TO 'samm'@'127.0.0.1'; GRANT ALL ON $DB.* TO 'samm'@'localhost'; GRANT SELECT ON mysql.* TO 'samm'@'127.0.0.1';"
   for f in "$ROOT"/db/*.sql; do
     [ -e "$f" ] || continue
-    cli samm < "$f" || { echo "db: failed loading $f" >&2; exit 1; }
+    cli "$DB" < "$f" || { echo "db: failed loading $f" >&2; exit 1; }
   done
 }
-if [ "$NEW" = 1 ] || [ "$1" = "reset" ] || ! cli -e "use samm" >/dev/null 2>&1; then load; fi
-echo "MariaDB on 127.0.0.1:$PORT (database samm)"
+if [ "$NEW" = 1 ] || [ "$1" = "reset" ] || ! cli -e "use $DB" >/dev/null 2>&1; then load; fi
+echo "MariaDB on 127.0.0.1:$PORT (database $DB)"

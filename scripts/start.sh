@@ -1,10 +1,11 @@
 #!/bin/bash
 # Starts the whole program on this machine: the database (created and filled from db/ on first
 # start), a build of the site, the FastCGI Mono server and nginx on 127.0.0.1; prints the URL.
-# `bash scripts/start.sh stop` stops the three servers.
+# `bash scripts/start.sh stop` stops the three servers. SAMM_RUN, SAMM_HTTP_PORT, SAMM_FCGI_PORT and
+# SAMM_DB (a connection string) run a second instance beside the first.
 set -e
 ROOT="$(cd "$(dirname "$0")/.." && pwd)"
-RUN="$ROOT/run"; PORT_HTTP=${SAMM_HTTP_PORT:-8061}; PORT_FCGI=${SAMM_FCGI_PORT:-9061}
+RUN="${SAMM_RUN:-$ROOT/run}"; PORT_HTTP=${SAMM_HTTP_PORT:-8061}; PORT_FCGI=${SAMM_FCGI_PORT:-9061}
 mkdir -p "$RUN/nginx"
 stop() {
   for f in "$RUN/nginx.pid" "$RUN/fastcgi.pid"; do
@@ -14,12 +15,14 @@ stop() {
     kill -9 "$p" 2>/dev/null || true; rm -f "$f"
   done
 }
-if [ "$1" = "stop" ]; then stop; bash "$ROOT/scripts/db.sh" stop; exit 0; fi
+if [ "$1" = "stop" ]; then stop; [ -n "$SAMM_RUN" ] || bash "$ROOT/scripts/db.sh" stop; exit 0; fi
 bash "$ROOT/scripts/db.sh"
 [ "$SAMM_NO_BUILD" = 1 ] || dotnet build "$ROOT/src/obtetor.vbproj" -nologo -v q
 stop
 export MONO_IOMAP=all
-nohup fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:$PORT_FCGI \
+# Pages are compiled at run time into a temp folder of this instance, emptied at each start.
+rm -rf "$RUN/tmp"; mkdir -p "$RUN/tmp"
+TMPDIR="$RUN/tmp" nohup fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:$PORT_FCGI \
   /logfile="$RUN/fastcgi.log" /loglevels=Standard >"$RUN/fastcgi.out" 2>&1 &
 echo $! > "$RUN/fastcgi.pid"
 cat > "$RUN/nginx/nginx.conf" <<CONF

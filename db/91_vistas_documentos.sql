@@ -207,8 +207,7 @@ CREATE VIEW `view_doc_documento_alquiler` AS SELECT s.*,
 FROM `doc_documento.alquiler` s JOIN `doc_documento` d ON d.id = s.id;
 
 CREATE VIEW `view_doc_documento_contacto` AS SELECT * FROM `doc_documento_contacto`;
--- The type form's filter spells the Incoterm flag mostrarInconterm.
-CREATE VIEW `view_doc_tipoDocumento` AS SELECT t.*, t.`mostrarIncoterm` AS `mostrarInconterm` FROM `doc_tipoDocumento` t;
+CREATE VIEW `view_doc_tipoDocumento` AS SELECT * FROM `doc_tipoDocumento`;
 CREATE VIEW `view_doc_subtipoDocumento` AS SELECT * FROM `doc_subtipoDocumento`;
 CREATE VIEW `view_doc_estadoTipoDocumento` AS SELECT * FROM `doc_estadoTipoDocumento`;
 CREATE VIEW `view_doc_estrategiaPrioridad` AS SELECT * FROM `doc_estrategiaPrioridad`;

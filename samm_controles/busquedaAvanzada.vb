@@ -232,6 +232,8 @@ Namespace samm_controles
         ''' <summary>Clears the choice and the read-only text.</summary>
         Public Overridable Sub s_limpiar()
             a_str_texto = ""
+            ' The list is read again, so records made since the page opened appear in it.
+            ViewState("enlazado") = False
             ValorSeleccionado = -1
         End Sub
 

@@ -77,6 +77,16 @@ Namespace samm_controles
             End Set
         End Property
 
+        ''' <summary>
+        ''' Renders without indentation: Mono indents the text after the box's opening newline with
+        ''' tabs, which a browser posts back as part of the value.
+        ''' </summary>
+        Protected Overrides Sub Render(ByVal writer As HtmlTextWriter)
+            Dim v_sw As New IO.StringWriter()
+            MyBase.Render(New HtmlTextWriter(v_sw, ""))
+            writer.Write(v_sw.ToString())
+        End Sub
+
         Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
             MyBase.OnPreRender(e)
             Dim v_txt As TextBox = p_txt_texto

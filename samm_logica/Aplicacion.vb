@@ -9,7 +9,7 @@ Namespace samm_logica
         Private Sub New()
         End Sub
 
-        Private Shared ReadOnly s_dic_recursos As New Dictionary(Of String, System.Resources.ResourceManager)(StringComparer.OrdinalIgnoreCase)
+        Private Shared ReadOnly s_dic_recursos As New Dictionary(Of String, System.Resources.ResourceManager)()
 
         ''' <summary>
         ''' True when the record with this uid may be edited: no active lock (a pending or approved

@@ -8,7 +8,8 @@ Namespace samm_logica
 
         ''' <summary>
         ''' Deadline of a document: its date plus the response time (hours) of the priority. A
-        ''' priority that does not exist (e.g. -1, nothing picked) adds nothing.
+        ''' priority that does not exist (e.g. -1, nothing picked) adds nothing. The equipment does
+        ''' not change it.
         ''' </summary>
         Public Shared Function f_dat_fechaLimite(ByVal p_int_idPrioridad As Integer, ByVal p_dat_fecha As Date, ByVal p_obj_equipo As equ_equipo) As Date
             Dim v_obj_prioridad As New doc_prioridadDocumento(p_int_idPrioridad, -1)

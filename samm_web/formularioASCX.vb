@@ -120,7 +120,8 @@ Namespace samm_web
         Private Sub s_habilitarValidadores(ByVal p_ctl As Control, ByVal p_bln_habilitar As Boolean)
             For Each v_ctl As Control In p_ctl.Controls
                 If TypeOf v_ctl Is RequiredFieldValidator Then CType(v_ctl, BaseValidator).Enabled = p_bln_habilitar
-                s_habilitarValidadores(v_ctl, p_bln_habilitar)
+                ' A nested control (lookup, date, text) keeps its own validators: a_bln_obligatorio governs them.
+                If Not TypeOf v_ctl Is UserControl Then s_habilitarValidadores(v_ctl, p_bln_habilitar)
             Next
         End Sub
 

@@ -6,6 +6,13 @@ Imports capadatos.Acceso_datos
 Public Class Global_asax
     Inherits System.Web.HttpApplication
 
+    ''' <summary>The site's culture (Web.config), with the two currency decimals Mono's es-CO lacks.</summary>
+    Protected Sub Application_BeginRequest(ByVal sender As Object, ByVal e As EventArgs)
+        Dim v_cul As System.Globalization.CultureInfo = CType(System.Globalization.CultureInfo.GetCultureInfo("es-CO").Clone(), System.Globalization.CultureInfo)
+        v_cul.NumberFormat.CurrencyDecimalDigits = 2
+        System.Threading.Thread.CurrentThread.CurrentCulture = v_cul
+    End Sub
+
     Protected Sub Session_Start(ByVal sender As Object, ByVal e As EventArgs)
         Dim v_dtt As DataTable = Conexion.f_dtt_consultar("select id, id_perfil, eid from seg_usuario where usuario=@p0 and active=1", ConfigurationManager.AppSettings("usuarioSesion"))
         If v_dtt.Rows.Count > 0 Then

@@ -80,7 +80,7 @@ Partial Public Class controles_seg_doc_documento_entrada
         ' that code. A branch without one falls back to an exact id match.
         If bus_sucursal.ValorSeleccionado <> -1 Then
             ' Loads the branch record so its recursive code can be read.
-            Dim clasificacionPadre As New fenvovel_datos.ter_sucursal(bus_sucursal.ValorSeleccionado)
+            Dim clasificacionPadre As New samm_datos.ter_sucursal(bus_sucursal.ValorSeleccionado)
             If clasificacionPadre.a_str_codigorecursiva.Equals("") Then
                 str_filtro = str_filtro & " and [id_sucursal] =" & bus_sucursal.ValorSeleccionado
             Else
@@ -115,42 +115,42 @@ Partial Public Class controles_seg_doc_documento_entrada
         ' range, and one alone means a single point.
         If Not fec_fecha_fh.Texto = "" And Not fec_fecha_fh_bus.Texto = "" Then
             If Not fec_fecha_fh.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
             End If
             If Not fec_fecha_fh_bus.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
             End If
         Else
             If Not fec_fecha_fh.Texto = "" Then
                 ' When a time was entered, the single date is matched to that exact moment.
                 If Not fec_fecha_fh.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
                 Else
                     ' With no time, the lower bound is the selected date as stored, and the upper
                     ' bound is moved to 23:59 of the same day so the search covers that day.
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
                     ' Rebuilds the date as text and appends " 23:59" to form the end of the day.
-                    Dim strFechaBusqueda As String = fec_fecha_fh.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    Dim strFechaBusqueda As String = fec_fecha_fh.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     ' Overwrites the control's selected date, so after this call it holds the
                     ' 23:59 value, not the one the user picked.
                     fec_fecha_fh.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh.FechaSeleccionada)
                 End If
 
             End If
             If Not fec_fecha_fh_bus.Texto = "" Then
                 If Not fec_fecha_fh_bus.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
                 Else
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
                     ' Same end-of-day handling for the "to" box when it is filled alone.
-                    Dim strFechaBusqueda As String = fec_fecha_fh_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    Dim strFechaBusqueda As String = fec_fecha_fh_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     fec_fecha_fh_bus.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fecha_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fecha_fh_bus.FechaSeleccionada)
                 End If
             End If
         End If
@@ -159,36 +159,36 @@ Partial Public Class controles_seg_doc_documento_entrada
         ' Suggested date: same range-or-single-day rules as the document date.
         If Not fec_fechaSugerida_fh.Texto = "" And Not fec_fechaSugerida_fh_bus.Texto = "" Then
             If Not fec_fechaSugerida_fh.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
             End If
             If Not fec_fechaSugerida_fh_bus.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
             End If
         Else
             ' Single suggested date. An entered time matches that instant, and no time covers the
             ' whole day.
             If Not fec_fechaSugerida_fh.Texto = "" Then
                 If Not fec_fechaSugerida_fh.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
                 Else
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
-                    Dim strFechaBusqueda As String = fec_fechaSugerida_fh.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
+                    Dim strFechaBusqueda As String = fec_fechaSugerida_fh.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     fec_fechaSugerida_fh.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh.FechaSeleccionada)
                 End If
             End If
             If Not fec_fechaSugerida_fh_bus.Texto = "" Then
                 If Not fec_fechaSugerida_fh_bus.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
                 Else
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
-                    Dim strFechaBusqueda As String = fec_fechaSugerida_fh_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
+                    Dim strFechaBusqueda As String = fec_fechaSugerida_fh_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     fec_fechaSugerida_fh_bus.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaSugerida_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaSugerida_fh_bus.FechaSeleccionada)
                 End If
             End If
         End If
@@ -196,73 +196,73 @@ Partial Public Class controles_seg_doc_documento_entrada
         ' Closing date: same range-or-single-day rules.
         If Not fec_fechaCierre_ff.Texto = "" And Not fec_fechaCierre_ff_bus.Texto = "" Then
             If Not fec_fechaCierre_ff.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
             End If
             If Not fec_fechaCierre_ff_bus.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
             End If
         Else
             ' Single closing date. An entered time matches that instant, and no time covers the
             ' whole day.
             If Not fec_fechaCierre_ff.Texto = "" Then
                 If Not fec_fechaCierre_ff.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
                 Else
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
-                    Dim strFechaBusqueda As String = fec_fechaCierre_ff.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
+                    Dim strFechaBusqueda As String = fec_fechaCierre_ff.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     fec_fechaCierre_ff.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff.FechaSeleccionada)
                 End If
             End If
             If Not fec_fechaCierre_ff_bus.Texto = "" Then
                 If Not fec_fechaCierre_ff_bus.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
                 Else
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
-                    Dim strFechaBusqueda As String = fec_fechaCierre_ff_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
+                    Dim strFechaBusqueda As String = fec_fechaCierre_ff_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     fec_fechaCierre_ff_bus.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaCierre_ff] <=" & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaCierre_ff_bus.FechaSeleccionada)
                 End If
             End If
         End If
         ' Deadline date: same range-or-single-day rules.
         If Not fec_fechaLimite_fh.Texto = "" And Not fec_fechaLimite_fh_bus.Texto = "" Then
             If Not fec_fechaLimite_fh.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
             End If
             If Not fec_fechaLimite_fh_bus.Texto = "" Then
-                str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
+                str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
             End If
         Else
             ' Single deadline date. An entered time matches that instant, and no time covers the
             ' whole day.
             If Not fec_fechaLimite_fh.Texto = "" Then
                 If Not fec_fechaLimite_fh.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
                 Else
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
-                    Dim strFechaBusqueda As String = fec_fechaLimite_fh.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
+                    Dim strFechaBusqueda As String = fec_fechaLimite_fh.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     fec_fechaLimite_fh.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh.FechaSeleccionada)
                 End If
 
             End If
             If Not fec_fechaLimite_fh_bus.Texto = "" Then
                 If Not fec_fechaLimite_fh_bus.Horavalor = "" Then
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
                 Else
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
-                    Dim strFechaBusqueda As String = fec_fechaLimite_fh_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] >= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
+                    Dim strFechaBusqueda As String = fec_fechaLimite_fh_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                     strFechaBusqueda += " 23:59"
                     fec_fechaLimite_fh_bus.FechaSeleccionada = Convert.ToDateTime(strFechaBusqueda)
-                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & fenvovel_datos.Idae.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
+                    str_filtro = str_filtro & " and [doc_documento_entrada_fechaLimite_fh] <= " & Quavavan.Quavavan.f_str_fechaBD_hora(fec_fechaLimite_fh_bus.FechaSeleccionada)
                 End If
 
             End If

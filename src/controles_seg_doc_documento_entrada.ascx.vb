@@ -91,5 +91,67 @@ Partial Public Class controles_seg_doc_documento_entrada
         Return _str_msg
 
     End Function
- 
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        If Not IsPostBack Then
+            s_estrategiaDocumento()
+            vlsFormulario.HeaderText = Resources.res_mensajes.camposObligatorios
+        End If
+    End Sub
+
+    ''' <summary>Saves in the new and duplicate states; in search it sends the filter to the grid.</summary>
+    Protected Sub imbGuardar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles imbGuardar.Click
+        If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            s_guardarFormulario()
+            ' An empty message label is the sign that saving succeeded.
+            If lbl_mensaje.Text = "" Then
+                OnActualizaGrilla(New CommandEventArgs("guardarRegistro", a_str_argumento))
+                CType(Page.Master.FindControl("upp_barra"), UpdatePanel).Update()
+            End If
+        ElseIf a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
+            OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro()))
+        End If
+    End Sub
+
+    Protected Sub chb_ayudaCampo_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chb_ayudaCampo.CheckedChanged
+        If chb_ayudaCampo.Checked Then
+            establecerToolTipAyuda()
+        Else
+            quitarToolTipAyuda()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Search clears the form and shows the range boxes; the other states hide them and apply
+    ''' the required fields (the base has just enabled every validator), then the edit defaults
+    ''' or the read-only properties.
+    ''' </summary>
+    Protected Overrides Sub s_cambiarEstadoControles()
+        MyBase.s_cambiarEstadoControles()
+        If a_enu_estadoFormulario = enu_estadoFormulario.busqueda Then
+            s_limpiarControles()
+            s_mostrarControlesBusqueda()
+            s_quitarPropiedadesEdicion()
+        Else
+            s_ocultarControlesBusqueda()
+            camposRequeridosObligatorios()
+            If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then s_quitarPropiedadesEdicion() Else s_controlesEdicion()
+        End If
+        s_esconderCampoFechaCierre()
+    End Sub
+
+    Public Overrides Sub s_limpiarControles()
+        For Each v_txt As TextBox In New TextBox() {txt_documento_entrada, txt_telefonoEntrega, txt_asunto, txt_solicitante, txt_documento_codigo, txt_documento_numero, txt_documento_numero_bus, txt_prefijo, txt_subtotal, txt_subtotal_bus, txt_descuento, txt_descuento_bus, txt_iva, txt_iva_bus, txt_total, txt_total_bus, txt_costo, txt_costo_bus, txt_rentabilidad, txt_rentabilidad_bus, txt_trm, txt_trm_bus}
+            v_txt.Text = ""
+        Next
+        txt_direccionEntrega.Texto = ""
+        txt_observaciones.Texto = ""
+        For Each v_bus As samm_controles.busquedaAvanzada In New samm_controles.busquedaAvanzada() {bus_usuario_recibe, bus_tercero_transportador, bus_sucursal, bus_subtipoDocumento, bus_tercero_cliente, bus_documento, bus_tercero_proveedor, bus_prioridadDocumento, bus_moneda, bus_estadoTipoDocumento, bus_motivoestado, busContactos}
+            v_bus.s_limpiar()
+        Next
+        For Each v_fec As samm_controles.fechaAvanzada In New samm_controles.fechaAvanzada() {fec_fecha_fh, fec_fecha_fh_bus, fec_fechaSugerida_fh, fec_fechaSugerida_fh_bus, fec_fechaCierre_ff, fec_fechaCierre_ff_bus, fec_fechaLimite_fh, fec_fechaLimite_fh_bus}
+            v_fec.FechaSeleccionada = Nothing
+        Next
+        rbl_esPorAjuste.ClearSelection()
+    End Sub
 End Class

@@ -459,7 +459,7 @@ Partial Class controles_doc_documento_alquiler
         dttPrioridad = doc_prioridadDocumento.f_dttdoc_prioridadDocumentos("id_tipodocumento=" & enu_tipoDocumento.alquiler, "", "", f_str_empresaActual)
         dttSubtipo = doc_subtipoDocumento.f_dttdoc_subtipoDocumentos("id_tipoDocumento=" & enu_tipoDocumento.alquiler, "", "top 1 id", f_str_empresaActual)
         If Me.a_int_idRegistroSeleccionado = 0 Then
-            OBJalquiler = New doc_documento_alquiler(f_int_usuarioActual())
+            OBJalquiler = New doc_documento_alquiler(0, f_int_usuarioActual())
 
         Else
             OBJalquiler = New doc_documento_alquiler(Me.a_int_idRegistroSeleccionado, f_int_usuarioActual())
@@ -584,7 +584,7 @@ Partial Class controles_doc_documento_alquiler
             Else
 
                 str_filtro &= " and [doc_documento_alquiler_fecha_fh] >= convert(smalldatetime, '" & Format(Me.fec_fecha_fh.FechaSeleccionada, "dd/MM/yyyy HH:mm") & "',103)"
-                str_fechaActualHora = Me.fec_fecha_fh.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_fechaActualHora = Me.fec_fecha_fh.FechaSeleccionada.ToString("yyyy-MM-dd")
                 ' With no hour given, the upper bound moves to 23:59 of the same day, so the
                 ' whole day matches.
                 str_fechaActualHora &= " 23:59"
@@ -599,11 +599,11 @@ Partial Class controles_doc_documento_alquiler
                 str_filtro &= " and [doc_documento_alquiler_fecha_fh] >= convert(smalldatetime, '" & Format(Me.fec_fecha_fh_bus.FechaSeleccionada, "dd/MM/yyyy HH:mm") & "',103)"
                 str_filtro &= " and [doc_documento_alquiler_fecha_fh] <= convert(smalldatetime, '" & Format(Me.fec_fecha_fh_bus.FechaSeleccionada, "dd/MM/yyyy HH:mm") & "',103)"
             Else
-                str_filtro &= " and [doc_documento_alquiler_fecha_fh] >= convert(smalldatetime, '" & Format(CStr(Me.fec_fecha_fh_bus.FechaSeleccionada) & " 00:00", "dd/MM/yyyy HH:mm") & "',103)"
-                str_fechaLimiteHora = Me.fec_fecha_fh_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_filtro &= " and [doc_documento_alquiler_fecha_fh] >= convert(smalldatetime, '" & Format(Me.fec_fecha_fh_bus.FechaSeleccionada, "dd/MM/yyyy") & " 00:00',103)"
+                str_fechaLimiteHora = Me.fec_fecha_fh_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                 str_fechaLimiteHora &= " 23:59"
                 Me.fec_fecha_fh_bus.FechaSeleccionada = Convert.ToDateTime(str_fechaLimiteHora)
-                str_filtro &= " and [doc_documento_alquiler_fecha_fh] <= convert(smalldatetime, '" & Format(CStr(Me.fec_fecha_fh_bus.FechaSeleccionada) & " 23:59", "dd/MM/yyyy HH:mm") & "',103)"
+                str_filtro &= " and [doc_documento_alquiler_fecha_fh] <= convert(smalldatetime, '" & Format(Me.fec_fecha_fh_bus.FechaSeleccionada, "dd/MM/yyyy") & " 23:59',103)"
             End If
 
         End If
@@ -617,19 +617,19 @@ Partial Class controles_doc_documento_alquiler
                 str_filtro &= " and [doc_documento_alquiler_fechaLimite_fh] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaLimite_fh.FechaSeleccionada)
             Else
                 str_filtro &= " and [doc_documento_alquiler_fechaLimite_fh] >= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaLimite_fh.FechaSeleccionada)
-                str_fechaLimiteHora = Me.fec_fechaLimite_fh.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_fechaLimiteHora = Me.fec_fechaLimite_fh.FechaSeleccionada.ToString("yyyy-MM-dd")
                 str_fechaLimiteHora &= " 23:59"
                 Me.fec_fechaLimite_fh.FechaSeleccionada = Convert.ToDateTime(str_fechaLimiteHora)
                 str_filtro &= " and [doc_documento_alquiler_fechaLimite_fh] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaLimite_fh.FechaSeleccionada)
             End If
 
         ElseIf Not Me.fec_fechaLimite_fh_bus.Texto = "" Then
-            If Not fec_fechaLimite_fh.Horavalor = "" Then
+            If Not fec_fechaLimite_fh_bus.Horavalor = "" Then
                 str_filtro &= " and [doc_documento_alquiler_fechaLimite_fh] >= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaLimite_fh_bus.FechaSeleccionada)
                 str_filtro &= " and [doc_documento_alquiler_fechaLimite_fh] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaLimite_fh_bus.FechaSeleccionada)
             Else
                 str_filtro &= " and [doc_documento_alquiler_fechaLimite_fh] >= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaLimite_fh_bus.FechaSeleccionada)
-                str_fechaLimiteHora = Me.fec_fechaLimite_fh_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_fechaLimiteHora = Me.fec_fechaLimite_fh_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                 str_fechaLimiteHora &= " 23:59"
                 Me.fec_fechaLimite_fh_bus.FechaSeleccionada = Convert.ToDateTime(str_fechaLimiteHora)
                 str_filtro &= " and [doc_documento_alquiler_fechaLimite_fh] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaLimite_fh_bus.FechaSeleccionada)
@@ -645,7 +645,7 @@ Partial Class controles_doc_documento_alquiler
                 str_filtro &= " and [doc_documento_alquiler_fechaSugerida_fh] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaCompromiso_ff.FechaSeleccionada)
             Else
                 str_filtro &= " and [doc_documento_alquiler_fechaSugerida_fh] >= " & " " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaCompromiso_ff.FechaSeleccionada)
-                str_fechacompromisoHora = Me.fec_fechaCompromiso_ff.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_fechacompromisoHora = Me.fec_fechaCompromiso_ff.FechaSeleccionada.ToString("yyyy-MM-dd")
                 str_fechacompromisoHora &= " 23:59"
                 Me.fec_fechaCompromiso_ff.FechaSeleccionada = Convert.ToDateTime(str_fechacompromisoHora)
                 str_filtro &= " and [doc_documento_alquiler_fechaSugerida_fh] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaCompromiso_ff.FechaSeleccionada)
@@ -657,7 +657,7 @@ Partial Class controles_doc_documento_alquiler
                 str_filtro &= " and [doc_documento_alquiler_fechaSugerida_fh] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaCompromiso_ff_bus.FechaSeleccionada)
             Else
                 str_filtro &= " and [doc_documento_alquiler_fechaSugerida_fh] >= " & " " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaCompromiso_ff_bus.FechaSeleccionada)
-                str_fechacompromisoHora = Me.fec_fechaCompromiso_ff_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_fechacompromisoHora = Me.fec_fechaCompromiso_ff_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                 str_fechacompromisoHora &= " 23:59"
                 Me.fec_fechaCompromiso_ff_bus.FechaSeleccionada = Convert.ToDateTime(str_fechacompromisoHora)
 
@@ -673,19 +673,19 @@ Partial Class controles_doc_documento_alquiler
                 str_filtro &= " and [fechaFin_ff] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaFin_ff.FechaSeleccionada)
             Else
                 str_filtro &= " and [fechaFin_ff] >= " & " " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaFin_ff.FechaSeleccionada)
-                str_fechafinHora = Me.fec_fechaFin_ff.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_fechafinHora = Me.fec_fechaFin_ff.FechaSeleccionada.ToString("yyyy-MM-dd")
                 str_fechafinHora &= " 23:59"
                 Me.fec_fechaFin_ff.FechaSeleccionada = Convert.ToDateTime(str_fechafinHora)
                 str_filtro &= " and [fechaFin_ff] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaFin_ff.FechaSeleccionada)
             End If
 
         ElseIf Not Me.fec_fechaFin_ff_bus.Texto = "" Then
-            If Not fec_fechaFin_ff.Horavalor = "" Then
+            If Not fec_fechaFin_ff_bus.Horavalor = "" Then
                 str_filtro &= " and [fechaFin_ff] >= " & " " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaFin_ff_bus.FechaSeleccionada)
                 str_filtro &= " and [fechaFin_ff] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaFin_ff_bus.FechaSeleccionada)
             Else
                 str_filtro &= " and [fechaFin_ff] >= " & " " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaFin_ff_bus.FechaSeleccionada)
-                str_fechafinHora = Me.fec_fechaFin_ff_bus.FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                str_fechafinHora = Me.fec_fechaFin_ff_bus.FechaSeleccionada.ToString("yyyy-MM-dd")
                 str_fechafinHora &= " 23:59"
                 Me.fec_fechaFin_ff_bus.FechaSeleccionada = Convert.ToDateTime(str_fechafinHora)
                 str_filtro &= " and [fechaFin_ff] <= " & Quavavan.f_str_fechaBD_hora(Me.fec_fechaFin_ff_bus.FechaSeleccionada)
@@ -721,11 +721,11 @@ Partial Class controles_doc_documento_alquiler
 
         End If
         If Not Me.txt_observaciones.Texto = "" Then str_filtro &= " and [observaciones] like '%" & txt_observaciones.Texto.Replace("'", "''") & "%'"
-        If Me.bus_estados.ValorSeleccionado > 0 Then str_filtro &= " and [doc_documento_alquiler_id_estadoTipodocumento] like '%" & Me.bus_estados.ValorSeleccionado & "%'"
-        If Me.bus_subtipoDocumento.ValorSeleccionado > 0 Then str_filtro &= " and [doc_documento_alquiler_id_subTipodocumento] like '%" & Me.bus_subtipoDocumento.ValorSeleccionado & "%'"
+        If Me.bus_estados.ValorSeleccionado > 0 Then str_filtro &= " and [doc_documento_alquiler_id_estadoTipodocumento] =" & Me.bus_estados.ValorSeleccionado
+        If Me.bus_subtipoDocumento.ValorSeleccionado > 0 Then str_filtro &= " and [doc_documento_alquiler_id_subTipodocumento] =" & Me.bus_subtipoDocumento.ValorSeleccionado
         ' When priority is hidden it is disabled and preset (see s_ocultarSeleccionados), so
         ' that preset value is not used as a search condition.
-        If Me.bus_prioridadDocumento.ValorSeleccionado > 0 AndAlso Not Me.bus_prioridadDocumento.a_bol_deshabilitar Then str_filtro &= " and [doc_documento_alquiler_id_prioridaddocumento] like '%" & Me.bus_prioridadDocumento.ValorSeleccionado & "%'"
+        If Me.bus_prioridadDocumento.ValorSeleccionado > 0 AndAlso Not Me.bus_prioridadDocumento.a_bol_deshabilitar Then str_filtro &= " and [doc_documento_alquiler_id_prioridaddocumento] =" & Me.bus_prioridadDocumento.ValorSeleccionado
         If Me.bus_usuarioAsignado.ValorSeleccionado > 0 Then str_filtro &= " and [doc_documento_alquiler_id_usuario_asignado] =" & Me.bus_usuarioAsignado.ValorSeleccionado
 
         Return str_filtro
@@ -1008,7 +1008,7 @@ Partial Class controles_doc_documento_alquiler
     Private Sub s_estrategiaDocumento()
         Dim strEstrategia As String = ""
 
-        Dim dttPrioridad As DataTable = doc_prioridadDocumento.f_dttdoc_prioridadDocumentos("id_tipoDocumento =" & 2, "", "( select estrategiaPrioridad from  doc_estrategiaPrioridad where id= id_estrategiaPrioridad)as estrategiaPrioridad,id,id_estrategiaPrioridad ", f_str_empresaActual)
+        Dim dttPrioridad As DataTable = doc_prioridadDocumento.f_dttdoc_prioridadDocumentos("id_tipoDocumento =" & enu_tipoDocumento.alquiler, "", "( select estrategiaPrioridad from  doc_estrategiaPrioridad where id= id_estrategiaPrioridad)as estrategiaPrioridad,id,id_estrategiaPrioridad ", f_str_empresaActual)
         For Each drfPrioridad As DataRow In dttPrioridad.Rows
             strEstrategia &= ",'" & drfPrioridad.Item("id") & "|" & drfPrioridad.Item("estrategiaPrioridad") & "'"
         Next

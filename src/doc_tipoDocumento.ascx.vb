@@ -299,9 +299,10 @@ Partial Class controles_seg_doc_tipoDocumento
         If rbl_esSalida.SelectedValue <> "" Then lstr_filtro &= " and [esSalida] = " & rbl_esSalida.SelectedValue
         If rbl_mostrarBodega.SelectedValue <> "" Then lstr_filtro &= " and [mostrarBodega] = " & rbl_mostrarBodega.SelectedValue
         If rbl_mostrarCentroCosto.SelectedValue <> "" Then lstr_filtro &= " and [mostrarCentroCosto] = " & rbl_mostrarCentroCosto.SelectedValue
-        If rbl_mostrarInconterm.SelectedValue <> "" Then lstr_filtro &= " and [mostrarInconterm] = " & rbl_mostrarInconterm.SelectedValue
+        If rbl_mostrarInconterm.SelectedValue <> "" Then lstr_filtro &= " and [mostrarIncoterm] = " & rbl_mostrarInconterm.SelectedValue
         If rbl_puedeSerMayor.SelectedValue <> "" Then lstr_filtro &= " and [puedeSerMayor] = " & rbl_puedeSerMayor.SelectedValue
         If rbl_puedeSerMenor.SelectedValue <> "" Then lstr_filtro &= " and [puedeSerMenor] = " & rbl_puedeSerMenor.SelectedValue
+        If rbl_esUrgente.SelectedValue <> "" Then lstr_filtro &= " and [esUrgente] = " & rbl_esUrgente.SelectedValue
         Return lstr_filtro
     End Function
 

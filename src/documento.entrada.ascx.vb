@@ -469,20 +469,14 @@ Partial Public Class controles_seg_doc_documento_entrada
             Dim v_str_replica As enu_replicarItems = Documento.f_int_validaReplicarItemsEnFlujoDocumento(v_doc_documento.a_int_id_subtipoDocumento, v_doc_documento.a_int_id_estadoTipoDocumento, v_doc_registro.a_int_id_subtipoDocumento, web.f_str_empresaActual("doc_flujoDocumento"))
             '----------------------------------------------------------------
             If v_str_replica <> enu_replicarItems.Inhabilitar Then
-                ' A subtype 14 record created from a doc_documento_ot origin needs that origin
-                ' to have equipment. An equipment id of 0 stops the save with the OTsinEquipo
-                ' message.
-                If v_doc_registro.a_int_id_subtipoDocumento = 14 AndAlso TypeOf v_doc_documento Is capadatos.samm_datos.doc_documento_ot Then
-                    If CType(v_doc_documento, capadatos.samm_datos.doc_documento_ot).a_int_id_equipo = 0 Then
+                ' A subtype 14 record created from a work order needs that origin to have
+                ' equipment. An equipment id of 0 stops the save with the OTsinEquipo message.
+                If v_doc_registro.a_int_id_subtipoDocumento = 14 AndAlso v_doc_documento.a_int_id_tipodocumento = enu_tipoDocumento.OrdenTrabajo Then
+                    If New capadatos.samm_datos.doc_documento_ot(v_doc_documento.a_int_id, web.f_int_usuarioActual).a_int_id_equipo = 0 Then
                         v_str_error = web.f_str_textoDesdeArchivoRecurso("res_etiquetas_doc", "OTsinEquipo")
                     End If
                 End If
                 If v_str_error = "" Then
-                    '----------------------------------------------------------------
-                    If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
-                        Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento.entrada", a_int_idRegistroDuplicar, v_doc_registro.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_documento.entrada"), web.f_str_licencia(True))
-                    End If
-                    '----------------------------------------------------------------
                     If samm_logica.Documento.f_bol_documentoConAtributosObligatorios(v_doc_registro.a_int_id_subtipoDocumento, web.f_str_empresaActual) Then
                         ' When the subtype has mandatory attributes, nothing is inserted here.
                         ' The record is serialized to the same per-user draft name that
@@ -500,6 +494,10 @@ Partial Public Class controles_seg_doc_documento_entrada
                         ' An empty string from the insert means success. Any other text is
                         ' shown as the save error.
                         v_str_error = v_doc_registro.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
+                        '----------------------------------------------------------------
+                        If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
+                            Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento.entrada", a_int_idRegistroDuplicar, v_doc_registro.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_documento.entrada"), web.f_str_licencia(True))
+                        End If
                         '----------------------------------------------------------------------------------------
                     End If
                 End If
@@ -525,7 +523,7 @@ Partial Public Class controles_seg_doc_documento_entrada
                 l_int_idPrefactura = Request.QueryString("src")
                 v_str_error = f_str_generarTrazabilidad(l_int_idPrefactura, v_doc_registro.a_int_id)
             End If
-            lbl_mensaje.Text = CType(Page, FormularioDocumento).s_accionesAlCrearDocumento(a_int_idRegistroDuplicar, v_doc_registro.a_int_id, txt_documento_numero)
+            lbl_mensaje.Text = v_str_error & CType(Page, FormularioDocumento).s_accionesAlCrearDocumento(a_int_idRegistroDuplicar, v_doc_registro.a_int_id, txt_documento_numero)
             '---------------------------------------------------
             a_int_idRegistroSeleccionado = v_doc_registro.a_int_id
             s_cambiarEstadoControles()

@@ -212,8 +212,8 @@ Partial Class controles_seg_cat_catalogo_equipo
         bus_marca.s_limpiar()
         txt_garantiaDias.Text = ""
         txt_garantiaHoras.Text = ""
-        ' Assigning Nothing clears the radio selection.
-        rbl_manejaHorometro.SelectedValue = Nothing
+        ' ClearSelection empties the radio selection (under Mono, assigning Nothing leaves it).
+        rbl_manejaHorometro.ClearSelection()
 
         txt_catalogo_codigo.Text = ""
         bus_familia.s_limpiar()
@@ -221,10 +221,10 @@ Partial Class controles_seg_cat_catalogo_equipo
         txt_codigoInventario.Text = ""
         txt_precioVenta.Text = ""
         txt_tiempoConsecucion.Text = ""
-        rbl_esNacional.SelectedValue = Nothing
+        rbl_esNacional.ClearSelection()
         bus_impuesto.s_limpiar()
         txt_descripcion.Texto = ""
-        rbl_bloquearCostear.SelectedValue = Nothing
+        rbl_bloquearCostear.ClearSelection()
     End Sub
 
     '/*

@@ -73,7 +73,7 @@ Partial Public Class controles_seg_ter_sector
             Me.txt_sector_codigo.CssClass = "txt_formulario_bus"
         End If
 
-        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo) Then
+        If (Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
             Me.s_ocultarControlesBusqueda()
             Me.txt_sector.CssClass = "txt_formulario"
             Me.txt_sector_codigo.CssClass = "txt_formulario"

@@ -11,6 +11,8 @@ Public Class Sitio
     Private ReadOnly m_cli As HttpClient
     Public Property Html As String = ""
     Public Property Url As String = ""
+    ''' <summary>Joins the several values of one field (a multiple list): "1" &amp; Separador &amp; "4".</summary>
+    Public Const Separador As String = ChrW(1)
 
     Public Sub New()
         m_cli = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer(), .AllowAutoRedirect = True})
@@ -44,14 +46,19 @@ Public Class Sitio
             d(n) = If(t = "checkbox" AndAlso Atributo(tag, "value") = "", "on", Atributo(tag, "value"))
         Next
         For Each m As Match In Regex.Matches(Html, "<select\b[^>]*>.*?</select>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-            Dim n = Atributo(Regex.Match(m.Value, "<select\b[^>]*>").Value, "name")
-            Dim sel = Regex.Match(m.Value, "<option\b[^>]*selected[^>]*>", RegexOptions.IgnoreCase)
-            If Not sel.Success Then sel = Regex.Match(m.Value, "<option\b[^>]*>", RegexOptions.IgnoreCase)
-            If n <> "" AndAlso sel.Success Then d(n) = Atributo(sel.Value, "value")
+            Dim tag = Regex.Match(m.Value, "<select\b[^>]*>").Value
+            Dim n = Atributo(tag, "name")
+            Dim sel = Regex.Matches(m.Value, "<option\b[^>]*selected[^>]*>", RegexOptions.IgnoreCase).Cast(Of Match)().Select(Function(o) Atributo(o.Value, "value")).ToList()
+            ' A single list with nothing marked posts its first option; a multiple one posts what is marked.
+            If sel.Count = 0 AndAlso Not Regex.IsMatch(tag, "\bmultiple\b") Then
+                Dim o = Regex.Match(m.Value, "<option\b[^>]*>", RegexOptions.IgnoreCase)
+                If o.Success Then sel.Add(Atributo(o.Value, "value"))
+            End If
+            If n <> "" AndAlso sel.Count > 0 Then d(n) = String.Join(Separador, sel)
         Next
         For Each m As Match In Regex.Matches(Html, "<textarea\b[^>]*>(.*?)</textarea>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             Dim n = Atributo(m.Value, "name")
-            If n <> "" Then d(n) = WebUtility.HtmlDecode(m.Groups(1).Value)
+            If n <> "" Then d(n) = Regex.Replace(WebUtility.HtmlDecode(m.Groups(1).Value), "^\r?\n", "")
         Next
         Return d
     End Function
@@ -81,11 +88,15 @@ Public Class Sitio
         End If
         Dim accion = Regex.Match(Html, "<form\b[^>]*action=""([^""]*)""").Groups(1).Value
         Dim destino = If(accion = "", Url, New Uri(New Uri(Url), WebUtility.HtmlDecode(accion)).ToString())
-        Dim r = m_cli.PostAsync(destino, New FormUrlEncodedContent(d)).Result
+        Dim r = m_cli.PostAsync(destino, New FormUrlEncodedContent(Pares(d))).Result
         Html = r.Content.ReadAsStringAsync().Result
         Url = destino
         If Not r.IsSuccessStatusCode Then Throw New Exception("POST " & destino & ": " & CInt(r.StatusCode) & " " & Html)
     End Sub
+
+    Private Shared Function Pares(ByVal d As Dictionary(Of String, String)) As IEnumerable(Of KeyValuePair(Of String, String))
+        Return d.SelectMany(Function(kv) kv.Value.Split(Separador).Select(Function(v) New KeyValuePair(Of String, String)(kv.Key, v)))
+    End Function
 
     ''' <summary>Picks row N (from 0) of the grid of records.</summary>
     Public Sub ElegirFila(ByVal p_fila As Integer)
@@ -101,7 +112,7 @@ Public Class Sitio
         d("__EVENTARGUMENT") = p_argumento
         Dim accion = Regex.Match(Html, "<form\b[^>]*action=""([^""]*)""").Groups(1).Value
         Dim destino = If(accion = "", Url, New Uri(New Uri(Url), WebUtility.HtmlDecode(accion)).ToString())
-        Dim r = m_cli.PostAsync(destino, New FormUrlEncodedContent(d)).Result
+        Dim r = m_cli.PostAsync(destino, New FormUrlEncodedContent(Pares(d))).Result
         Html = r.Content.ReadAsStringAsync().Result
         If Not r.IsSuccessStatusCode Then Throw New Exception("POST " & destino & ": " & CInt(r.StatusCode) & " " & Html)
     End Sub

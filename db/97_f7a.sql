@@ -8,3 +8,7 @@ SELECT 'tecnico1', 'Técnico Uno', '', 1, id, 1, 1, '', 1 FROM seg_cargo WHERE c
 INSERT INTO gas_tipoGasto (id, tipoGasto, tipoGasto_codigo, eid, uid, active) VALUES
  (1, 'Gasto adicional', 'ADG', 1, '', 1),
  (2, 'Registro', 'REG', 1, '', 1);
+-- Functions a report can belong to (the report form's lookup).
+INSERT INTO rep_funcionalidad (funcionalidad, funcionalidad_codigo, eid, uid, active) VALUES
+ ('Órdenes de trabajo', 'OT', 1, '', 1),
+ ('Equipos', 'EQU', 1, '', 1);

@@ -57,7 +57,7 @@ Namespace samm_logica
         MenuEnHome
     End Enum
 
-    ''' <summary>Field codes of the request form, as listed in the gen_config "CamposSolicitud" value (12 = equipment, see enu_camposSolicitud).</summary>
+    ''' <summary>Field codes of the request form, as listed in the gen_config "CamposSolicitud" value (callers use the same codes under enu_camposSolicitud).</summary>
     Public Enum enu_cam_solicitud
         Zona = 0
         UsuarioAsignado = 1
@@ -74,9 +74,22 @@ Namespace samm_logica
         Proveedor = 13
     End Enum
 
-    ''' <summary>The same field codes as enu_cam_solicitud, under the name the save code uses.</summary>
+    ''' <summary>The field codes of the request form under their fuller name; every caller uses this one.</summary>
     Public Enum enu_camposSolicitud
+        Zona = 0
+        UsuarioAsignado = 1
+        MedioSolicitud = 2
+        FechaSugerida = 3
+        CodigoSolicitud = 4
+        Contacto = 5
+        Cargo = 6
+        Direccion = 7
+        Telefono = 8
+        Email = 9
+        Fax = 10
+        DepartamentoSolicitud = 11
         Equipo = 12
+        Proveedor = 13
     End Enum
 
 End Namespace

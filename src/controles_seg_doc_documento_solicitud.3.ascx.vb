@@ -291,7 +291,7 @@ Partial Class controles_seg_doc_documento_solicitud
         ' first row's valor is read.
         If l_dttConfig.Rows.Count > 0 Then
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Zona)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Zona)) Then
                 lbl_id_zona.Visible = False
                 bus_zona.Visible = False
                 ' A hidden required lookup cannot be changed by the user, so a -1 selection is
@@ -305,7 +305,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 bus_zona.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.UsuarioAsignado)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.UsuarioAsignado)) Then
                 lbl_usuarioAsignado.Visible = False
                 bus_UsuarioAsignado.Visible = False
                 If bus_UsuarioAsignado.a_bln_obligatorio And bus_UsuarioAsignado.ValorSeleccionado = -1 Then
@@ -316,7 +316,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 bus_UsuarioAsignado.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.MedioSolicitud)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.MedioSolicitud)) Then
                 lbl_id_medioSolicitud.Visible = False
                 bus_medioSolicitud.Visible = False
                 If bus_medioSolicitud.a_bln_obligatorio And bus_medioSolicitud.ValorSeleccionado = -1 Then
@@ -327,7 +327,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 bus_medioSolicitud.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.FechaSugerida)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.FechaSugerida)) Then
                 lbl_fechasugerida_ff.Visible = False
                 fec_fechasugerida_ff.Visible = False
                 ' A hidden required suggested date is reset to the same 1900-01-01 value used
@@ -340,7 +340,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 fec_fechasugerida_ff.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.CodigoSolicitud)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.CodigoSolicitud)) Then
                 lbl_documento_codigo.Visible = False
                 txt_documento_codigo.Visible = False
             Else
@@ -351,7 +351,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 End If
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Contacto)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Contacto)) Then
                 lbl_contacto.Visible = False
                 busContactos.Visible = False
                 If busContactos.a_bln_obligatorio And busContactos.ValorSeleccionado = "" Then
@@ -364,7 +364,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 busContactos.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Cargo)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Cargo)) Then
                 lbl_cargo.Visible = False
                 txt_cargo.Visible = False
                 If lbl_cargo.CssClass = "lblobligatorio" Then
@@ -376,7 +376,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 txt_cargo.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Direccion)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Direccion)) Then
                 lbl_direccion.Visible = False
                 txt_direccion.Visible = False
                 If lbl_direccion.CssClass = "lblobligatorio" Then
@@ -387,7 +387,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 txt_direccion.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Telefono)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Telefono)) Then
                 lbl_telefono.Visible = False
                 txt_telefono.Visible = False
                 ' The telephone validator follows visibility so a hidden field never blocks the
@@ -403,7 +403,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 txt_telefono.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Email)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Email)) Then
                 lbl_email.Visible = False
                 txt_email.Visible = False
                 If lbl_email.CssClass = "lblobligatorio" Then
@@ -414,7 +414,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 txt_email.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Fax)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Fax)) Then
                 lbl_fax.Visible = False
                 txt_fax.Visible = False
                 If lbl_fax.CssClass = "lblobligatorio" Then
@@ -425,7 +425,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 txt_fax.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.DepartamentoSolicitud)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.DepartamentoSolicitud)) Then
                 lbl_id_departamentoSolicitud.Visible = False
                 bus_departamentoSolicitud.Visible = False
                 If bus_departamentoSolicitud.ValorSeleccionado = -1 Then
@@ -436,7 +436,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 bus_departamentoSolicitud.Visible = True
             End If
 
-            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_cam_solicitud.Proveedor)) Then
+            If f_bln_ocultarCampo(l_dttConfig.Rows(0).Item("valor"), CInt(enu_camposSolicitud.Proveedor)) Then
                 lbl_id_tercero_proveedor.Visible = False
                 bus_tercero_proveedor.Visible = False
             Else

@@ -495,7 +495,7 @@ Partial Class controles_doc_documento_alquiler
             OBJalquiler.a_dat_fecha_fh = fec_fecha_fh.FechaSeleccionada
             lbl_mensaje.Text = ""
         Else
-            lbl_mensaje.Text = Aplicacion.f_str_textoRecurso("res_mensajes", "fechaInvalida")
+            lbl_mensaje.Text = web.f_str_textoDesdeArchivoRecurso("res_mensajes", "fechaInvalida")
             Exit Sub
         End If
         If Me.a_int_idRegistroSeleccionado = 0 Then

@@ -73,7 +73,7 @@ Partial Class controles_seg_doc_documento_entrada
                 bus_sucursal.ValorSeleccionado = v_obj_doc_documento_solicitud.a_int_id_sucursal
                 txt_telefonoEntrega.Text = v_obj_doc_documento_solicitud.a_str_telefono
                 txt_direccionEntrega.Texto = v_obj_doc_documento_solicitud.a_str_direccion
-            Case samm_logica.enu_tipoDocumento.orden_trabajo
+            Case samm_logica.enu_tipoDocumento.OrdenTrabajo
 
 
                 v_obj_doc_documento_orden = New doc_documento_ot(v_obj_documento.a_int_id)
@@ -127,7 +127,7 @@ Partial Class controles_seg_doc_documento_entrada
                     & " AND id_subtipoDocumento_origen=" & v_obj_documento.a_int_id_subtipoDocumento _
                     & " AND id_estadotipoDocumento_origen=" & v_obj_documento.a_int_id_estadoTipoDocumento, _
                     "", "id_subtipodocumento_destino as id_destino", samm_web.web.f_str_empresaActual("doc_flujodocumento"))
-        bus_subtipoDocumento.a_str_filtros = MyBase.f_str_obtenerFiltroDocumento(samm_logica.enu_tipoDocumento.orden_entrada)
+        bus_subtipoDocumento.a_str_filtros = MyBase.f_str_obtenerFiltroDocumento(samm_logica.enu_tipoDocumento.DocumentoEntrada)
         bus_subtipoDocumento.s_enlazar()
         If v_dtt_flujoDocumentos.Rows.Count > 0 Then
             If v_dtt_flujoDocumentos.Rows.Count = 1 Then
@@ -139,7 +139,7 @@ Partial Class controles_seg_doc_documento_entrada
                     bus_subtipoDocumento.s_enlazar()
                     bus_subtipoDocumento.ValorSeleccionado = Request.QueryString.Item("st")
                 Else
-                    If v_enu_tipoDocumento = enu_tipoDocumento.orden_trabajo AndAlso New doc_documento_ot(Request.QueryString.Item("src")).a_bol_enTaller Then
+                    If v_enu_tipoDocumento = enu_tipoDocumento.OrdenTrabajo AndAlso New doc_documento_ot(Request.QueryString.Item("src")).a_bol_enTaller Then
                         bus_subtipoDocumento.ValorSeleccionado = enu_subTipoDoc_ingreso.mantenimiento_correctivo_en_taller
                     Else
                         If v_dtt_flujoDocumentos.Select("id_destino not in(" & enu_subTipoDoc_ingreso.mantenimiento_correctivo_en_taller & ")").Length > 0 Then
@@ -162,7 +162,7 @@ Partial Class controles_seg_doc_documento_entrada
 
         bus_tercero_proveedor.ValorSeleccionado = v_obj_documento.a_int_id_tercero_proveedor
         busContactos.ValorSeleccionado = samm_logica.Miscelanea.f_str_campoToComas(samm_datos.doc_documento_contacto.f_dttdoc_documento_contactos("id_documento=" & CInt(Request.QueryString.Item("src")), "", "id_contacto", samm_web.web.f_str_empresaActual("doc_documento_contacto")), "id_contacto", ",")
-        If v_enu_tipoDocumento <> samm_logica.enu_tipoDocumento.orden_trabajo Then
+        If v_enu_tipoDocumento <> samm_logica.enu_tipoDocumento.OrdenTrabajo Then
             busContactos_seleccionar(Nothing, Nothing)
         End If
 

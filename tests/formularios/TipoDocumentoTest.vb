@@ -28,6 +28,7 @@ Public Class TipoDocumentoTest
         Assert.Equal(1, Contar(otro))
 
         ' The Incoterm and urgent flags filter the search: only the urgent one of the two shows.
+        s.Abrir("/forms/doc/doc_tipoDocumento.aspx")
         s.Enviar(Nothing, "btn_buscar")
         s.Enviar(New Dictionary(Of String, String) From {{"txt_tipoDocumento", prefijo}, {"rbl_mostrarInconterm", "1"}, {"rbl_esUrgente", "1"}}, "imbGuardar")
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value

@@ -1,0 +1,61 @@
+Imports System.Text.RegularExpressions
+Imports capadatos.Acceso_datos
+
+''' <summary>The incoming-document form, driven over HTTP as a person would: created from a service request (db/97_f8b.sql).</summary>
+Public Class EntradaTest
+
+    Private Shared Function Contar(ByVal p_asunto As String) As Integer
+        Return CInt(Conexion.f_obj_escalar("select count(*) from `doc_documento.entrada` where asunto=@p0", p_asunto))
+    End Function
+
+    <Fact>
+    Public Sub CreaDesdeSolicitudBuscaAbreCambiaDuplicaYValida()
+        Dim s As New Sitio()
+        Dim clave = Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim asunto = "Entrada A " & clave
+        Dim otro = "Entrada B " & clave
+        Dim solicitud = CInt(Conexion.f_obj_escalar("select id from doc_documento where documento_codigo='SOL-F8B'"))
+
+        ' Opened from the request: its client, branch and contact come filled in.
+        s.Abrir("/forms/doc/doc_documento_entrada.aspx?src=" & solicitud)
+        Assert.Matches("<option[^>]*selected[^>]*value=""1""", Regex.Match(s.Html, "<select[^>]*busContactos.*?</select>", RegexOptions.Singleline).Value)
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_asunto", asunto}}, "imbGuardar")
+        Assert.Equal(1, Contar(asunto))
+        Dim id = CInt(Conexion.f_obj_escalar("select id from `doc_documento.entrada` where asunto=@p0", asunto))
+        Dim doc = Conexion.f_dtt_consultar("select id_documento, id_tipoDocumento, id_subtipoDocumento, id_tercero_cliente, documento_numero from doc_documento where id=@p0", id).Rows(0)
+        Assert.Equal(solicitud, CInt(doc("id_documento")))
+        Assert.Equal(5, CInt(doc("id_tipoDocumento")))
+        Assert.Equal(2, CInt(doc("id_tercero_cliente")))
+        Assert.True(CInt(doc("documento_numero")) > 0)
+        Assert.Equal(2, CInt(Conexion.f_obj_escalar("select id_sucursal from `doc_documento.entrada` where id=@p0", id)))
+        Assert.Equal(1, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento_contacto where active=1 and id_documento=@p0 and id_contacto=1", id)))
+
+        s.Enviar(Nothing, "btn_nuevo")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_asunto", otro}}, "imbGuardar")
+        Assert.Equal(1, Contar(otro))
+
+        ' Search by subject finds the first and not the second.
+        s.Enviar(Nothing, "btn_buscar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_asunto", asunto}}, "imbGuardar")
+        Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
+        Assert.Contains(asunto, grilla)
+        Assert.DoesNotContain(otro, grilla)
+
+        s.ElegirFila(0)
+        Assert.Equal(asunto, s.Valor("txt_asunto"))
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_solicitante", "Otro solicitante " & clave}}, "imbGuardar")
+        Assert.Equal("Otro solicitante " & clave, Conexion.f_obj_escalar("select solicitante from `doc_documento.entrada` where id=@p0", id).ToString())
+
+        s.Enviar(Nothing, "btn_duplicar")
+        s.Enviar(Nothing, "imbGuardar")
+        Assert.Equal(2, Contar(asunto))
+
+        ' Saving with the date empty shows the message and saves nothing.
+        s.Enviar(Nothing, "btn_nuevo")
+        Dim antes = CInt(Conexion.f_obj_escalar("select count(*) from doc_documento"))
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_asunto", "Entrada vacia " & clave}, {"fec_fecha_fh$txt_fecha", ""}}, "imbGuardar")
+        Assert.Equal(antes, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento")))
+        Assert.Contains(Resources.res_mensajes.camposObligatorios, s.Html)
+    End Sub
+
+End Class

@@ -115,6 +115,7 @@ Namespace samm_web
             If v_btn IsNot Nothing Then v_btn.Visible = (v_enu_estado <> enu_estadoFormulario.visualizacion)
             ' A search takes any field empty: the required-field validators apply only to saving.
             s_habilitarValidadores(Me, v_enu_estado <> enu_estadoFormulario.busqueda)
+            If TypeOf v_btn Is IButtonControl Then CType(v_btn, IButtonControl).CausesValidation = (v_enu_estado <> enu_estadoFormulario.busqueda)
         End Sub
 
         Private Sub s_habilitarValidadores(ByVal p_ctl As Control, ByVal p_bln_habilitar As Boolean)

@@ -128,12 +128,12 @@ Partial Class controles_seg_seg_cargo
     Public Overrides Sub s_limpiarControles()
         txt_cargo.Text = ""
         txt_cargo_codigo.Text = ""
-        ' Clearing the selection makes SelectedValue read as an empty string, so the filter skips
-        ' this flag.
-        rbl_esTecnico.ClearSelection()
-        rbl_esComercial.ClearSelection()
-        rbl_esCoordinador.ClearSelection()
-        rbl_esAdministrativo.ClearSelection()
+        ' Setting Nothing clears the selection; SelectedValue then reads as an empty string and
+        ' the filter skips this flag.
+        rbl_esTecnico.SelectedValue = Nothing
+        rbl_esComercial.SelectedValue = Nothing
+        rbl_esCoordinador.SelectedValue = Nothing
+        rbl_esAdministrativo.SelectedValue = Nothing
         txt_valorHora.Text = ""
     End Sub
 

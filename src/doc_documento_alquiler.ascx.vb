@@ -56,15 +56,16 @@ Partial Class controles_doc_documento_alquiler
             OnActualizaGrilla(New CommandEventArgs("ActualizaGrilla", f_str_obtenerFiltro))
         Else
             ' Before saving, the equipment of a linked document of type 2 must not already be
-            ' in another rental (a non-zero result). If it is, the save is refused and the
-            ' serial is shown.
+            ' in another rental (a non-zero result other than this one). If it is, the save is
+            ' refused and the serial is shown.
             If Me.bus_documento.ValorSeleccionado > 0 And str_mensajeError = "" Then
                 Dim intDoc As New doc_documento(bus_documento.ValorSeleccionado)
                 If intDoc.a_int_id_tipodocumento = 2 Then
                     ' Rows(0) always exists because f_dtt_equipoParaAfiliar adds exactly one
                     ' row. Each call builds a new table and loads the document again.
                     If f_dtt_equipoParaAfiliar().Rows(0).Item("id_equipo") <> 0 Then
-                        If samm_logica.Equipo.f_int_alquilerDelEquipo(CType(f_dtt_equipoParaAfiliar().Rows(0).Item("id_equipo"), Integer), f_str_empresaActual("equ_detalleAlquiler")) <> 0 Then
+                        Dim int_alquiler As Integer = samm_logica.Equipo.f_int_alquilerDelEquipo(CType(f_dtt_equipoParaAfiliar().Rows(0).Item("id_equipo"), Integer), f_str_empresaActual("equ_detalleAlquiler"))
+                        If int_alquiler <> 0 And int_alquiler <> Me.a_int_idRegistroSeleccionado Then
                             Dim intEquipo As New equ_equipo(CType(f_dtt_equipoParaAfiliar().Rows(0).Item("id_equipo"), Integer), f_int_usuarioActual)
                             str_mensajeError = f_str_textoDesdeArchivoRecurso("res_mensajes", "equipoNoDisponibleAlquiler") & ". " & f_str_textoDesdeArchivoRecurso("res_metadata", "equ_equipo_equipo_serial") & ": " & intEquipo.a_str_equipo_serial
                         End If

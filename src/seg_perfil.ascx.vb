@@ -119,10 +119,11 @@ Partial Public Class controles_seg_seg_perfil
         txt_perfil.Text = ""
         txt_perfil_codigo.Text = ""
         txt_descripcion.Text = ""
-        ' Clearing the selection leaves no option selected, which the filter reads as "any".
-        rbl_mostrarBotones.ClearSelection()
-        rbl_paraCliente.ClearSelection()
-        rbl_paraProveedor.ClearSelection()
+        ' Setting SelectedValue to Nothing leaves no option selected, which the filter reads as
+        ' "any".
+        rbl_mostrarBotones.SelectedValue = Nothing
+        rbl_paraCliente.SelectedValue = Nothing
+        rbl_paraProveedor.SelectedValue = Nothing
         ' An empty value clears the subtype selection.
         Me.busm_subtipoDocumento.ValorSeleccionado = ""
     End Sub

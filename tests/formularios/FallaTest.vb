@@ -25,7 +25,7 @@ Public Class FallaTest
 
         ' Search by name, open the row: the failure cannot go under its own child; a change saves.
         s.Enviar(Nothing, "btn_buscar")
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_falla", falla}, {"txt_procedimiento$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_falla", falla}}, "imbGuardar")
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
         Assert.Contains(falla, grilla)
         Assert.DoesNotContain(hija, grilla)

@@ -32,13 +32,13 @@ Public Class GastoTest
         s.Enviar(Nothing, "btn_nuevo")
         ElegirTipo(s, "2")
         Assert.DoesNotContain("$txt_valor""", s.Html)
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_gasto", registro}, {"fec_fecha_ff$txt_fecha", "11/12/2026"}, {"bus_usuario_solicitante$drpListado", "1"}, {"txt_concepto$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_gasto", registro}, {"fec_fecha_ff$txt_fecha", "11/12/2026"}, {"bus_usuario_solicitante$drpListado", "1"}}, "imbGuardar")
         Assert.Equal(0.0, CDbl(Fila(registro)("valor")))
         Assert.Equal(CInt(Fila(registro)("id")), CInt(Fila(registro)("numero")))
 
         ' Search by number range finds the first and not the second.
         s.Enviar(Nothing, "btn_buscar")
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_numero", a("id").ToString()}, {"txt_numero_bus", a("id").ToString()}, {"txt_concepto$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_numero", a("id").ToString()}, {"txt_numero_bus", a("id").ToString()}}, "imbGuardar")
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
         Assert.Contains(gasto, grilla)
         Assert.DoesNotContain(registro, grilla)

@@ -27,12 +27,12 @@ Public Class PrestamoTest
         Assert.Equal(1, CInt(fila("id_estadoPrestamo")))
         Dim id = CInt(fila("id"))
         s.Enviar(Nothing, "btn_nuevo")
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_prestamo", otro}, {"bus_usuario_entrego$drpListado", tecnico}, {"txt_notas$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_prestamo", otro}, {"bus_usuario_entrego$drpListado", tecnico}}, "imbGuardar")
         Assert.Equal(1, Contar(otro))
 
         ' Search by name.
         s.Enviar(Nothing, "btn_buscar")
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_prestamo", prestamo.Substring(3)}, {"txt_notas$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_prestamo", prestamo.Substring(3)}}, "imbGuardar")
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
         Assert.Contains(prestamo, grilla)
         Assert.DoesNotContain(otro, grilla)

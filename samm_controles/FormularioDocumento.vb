@@ -59,9 +59,10 @@ Namespace samm_web
 
         ''' <summary>
         ''' Actions after the first insert of a document p_int_idNuevo: gives it the next number of
-        ''' its subtype in its company (a document that already has a number keeps it) and, for a
-        ''' duplicate of p_int_idDuplicar, copies the source's intermediate rows (doc_documento_*).
-        ''' p_int_nuevoNumero returns the document's number. "" = done, else the error text.
+        ''' its subtype in its company. A document saved with a number keeps it, except a duplicate
+        ''' (p_int_idDuplicar &gt; 0): it carries its source's number and takes its own. (The forms
+        ''' copy the source's linked rows themselves.) p_int_nuevoNumero returns the number.
+        ''' "" = done, else the error text.
         ''' </summary>
         Public Shared Function f_str_accionesAlCrearDocumento(ByVal p_int_idDuplicar As Integer, ByVal p_int_idNuevo As Integer, ByRef p_int_nuevoNumero As Integer) As String
             Try
@@ -69,15 +70,12 @@ Namespace samm_web
                 If v_dtt.Rows.Count = 0 Then Return "No existe el documento " & p_int_idNuevo
                 Dim v_drw As DataRow = v_dtt.Rows(0)
                 p_int_nuevoNumero = Convert.ToInt32(v_drw("documento_numero"))
-                If p_int_nuevoNumero <= 0 Then
+                If p_int_nuevoNumero <= 0 OrElse p_int_idDuplicar > 0 Then
                     ' One statement: the number is taken and written at once.
                     Conexion.f_int_ejecutar("update doc_documento d join (select coalesce(max(documento_numero),0)+1 as n from doc_documento " &
-                        "where id_subtipoDocumento=@p1 and (eid=@p2 or (eid is null and @p2 is null))) m set d.documento_numero=m.n where d.id=@p0",
+                        "where id<>@p0 and id_subtipoDocumento=@p1 and (eid=@p2 or (eid is null and @p2 is null))) m set d.documento_numero=m.n where d.id=@p0",
                         p_int_idNuevo, v_drw("id_subtipoDocumento"), v_drw("eid"))
                     p_int_nuevoNumero = Convert.ToInt32(Conexion.f_obj_escalar("select documento_numero from doc_documento where id=@p0", p_int_idNuevo))
-                End If
-                If p_int_idDuplicar > 0 AndAlso p_int_idDuplicar <> p_int_idNuevo Then
-                    Return Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento", p_int_idDuplicar, p_int_idNuevo, web.f_int_usuarioActual(), Convert.ToString(v_drw("eid")), web.f_str_licencia(True))
                 End If
                 Return ""
             Catch ex As Exception

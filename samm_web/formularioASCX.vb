@@ -113,18 +113,10 @@ Namespace samm_web
             If v_pan IsNot Nothing Then v_pan.Enabled = (v_enu_estado <> enu_estadoFormulario.visualizacion)
             Dim v_btn As WebControl = TryCast(FindControl("imbGuardar"), WebControl)
             If v_btn IsNot Nothing Then v_btn.Visible = (v_enu_estado <> enu_estadoFormulario.visualizacion)
-            ' A search takes any field empty: the required-field validators apply only to saving.
-            s_habilitarValidadores(Me, v_enu_estado <> enu_estadoFormulario.busqueda)
+            ' A search takes any field empty: the button validates only when it saves.
             If TypeOf v_btn Is IButtonControl Then CType(v_btn, IButtonControl).CausesValidation = (v_enu_estado <> enu_estadoFormulario.busqueda)
         End Sub
 
-        Private Sub s_habilitarValidadores(ByVal p_ctl As Control, ByVal p_bln_habilitar As Boolean)
-            For Each v_ctl As Control In p_ctl.Controls
-                If TypeOf v_ctl Is RequiredFieldValidator Then CType(v_ctl, BaseValidator).Enabled = p_bln_habilitar
-                ' A nested control (lookup, date, text) keeps its own validators: a_bln_obligatorio governs them.
-                If Not TypeOf v_ctl Is UserControl Then s_habilitarValidadores(v_ctl, p_bln_habilitar)
-            Next
-        End Sub
 
         Public Overridable Sub s_limpiarControles()
         End Sub

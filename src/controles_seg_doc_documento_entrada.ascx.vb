@@ -135,8 +135,6 @@ Partial Public Class controles_seg_doc_documento_entrada
         Else
             s_ocultarControlesBusqueda()
             camposRequeridosObligatorios()
-            ' A copy takes the next number of its subtype, not the source's.
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then txt_documento_numero.Text = ""
             If a_enu_estadoFormulario = enu_estadoFormulario.visualizacion Then s_quitarPropiedadesEdicion() Else s_controlesEdicion()
         End If
         s_esconderCampoFechaCierre()

@@ -285,7 +285,7 @@ Partial Class controles_seg_doc_documento_solicitud
 
         Dim l_dttConfig As DataTable
 
-        l_dttConfig = gen_config.f_dttgen_configes("modulo = 'param' and eid=" & web.f_str_empresaActual & "and config='CamposSolicitud'", "eid", "valor", web.f_str_empresaActual)
+        l_dttConfig = gen_config.f_dttgen_configes("modulo = 'param' and eid=" & web.f_str_empresaActual & " and config='CamposSolicitud'", "eid", "valor", web.f_str_empresaActual)
 
         ' Without a CamposSolicitud row, visibility is left as declared in the markup. Only the
         ' first row's valor is read.

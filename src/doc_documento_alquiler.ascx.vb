@@ -540,9 +540,10 @@ Partial Class controles_doc_documento_alquiler
                     Dim objDocument As New doc_documento(CInt(Request.QueryString("src")), -1)
                     If objDocument.a_int_id_tipodocumento = enu_tipoDocumento.cotizacion Then
                         Dim con As samcore.IConfiguracion = samcore.FabricaConfiguracion.f_obj_obtenerconfiguracion
-                        strMsj = con.f_str_configuracionCOTALQ(OBJalquiler.a_int_id, CInt(Request.QueryString("src")), f_int_usuarioActual, f_str_empresaActual, f_str_licencia(True))
+                        strMsj &= con.f_str_configuracionCOTALQ(OBJalquiler.a_int_id, CInt(Request.QueryString("src")), f_int_usuarioActual, f_str_empresaActual, f_str_licencia(True))
                     End If
                 End If
+                lbl_mensaje.Text = strMsj
 
                 ' Re-applied now that the id is set, so s_controlesEdicion takes its
                 ' existing-record branch and locks the subtype.

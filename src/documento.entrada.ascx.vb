@@ -477,11 +477,6 @@ Partial Public Class controles_seg_doc_documento_entrada
                     End If
                 End If
                 If v_str_error = "" Then
-                    '----------------------------------------------------------------
-                    If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
-                        Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento.entrada", a_int_idRegistroDuplicar, v_doc_registro.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_documento.entrada"), web.f_str_licencia(True))
-                    End If
-                    '----------------------------------------------------------------
                     If samm_logica.Documento.f_bol_documentoConAtributosObligatorios(v_doc_registro.a_int_id_subtipoDocumento, web.f_str_empresaActual) Then
                         ' When the subtype has mandatory attributes, nothing is inserted here.
                         ' The record is serialized to the same per-user draft name that
@@ -499,6 +494,10 @@ Partial Public Class controles_seg_doc_documento_entrada
                         ' An empty string from the insert means success. Any other text is
                         ' shown as the save error.
                         v_str_error = v_doc_registro.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
+                        ' The copy's linked rows need its id, so they are copied after the insert.
+                        If v_str_error = "" And a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
+                            Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento.entrada", a_int_idRegistroDuplicar, v_doc_registro.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_documento.entrada"), web.f_str_licencia(True))
+                        End If
                         '----------------------------------------------------------------------------------------
                     End If
                 End If

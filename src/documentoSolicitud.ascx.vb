@@ -231,7 +231,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
             tax_taxonomia.CssClass = ""
             lbl_taxonomia.Visible = True
 
-            If Me.a_int_idRegistroSeleccionado And Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
+            If Me.a_int_idRegistroSeleccionado = 0 And Me.a_enu_estadoFormulario = enu_estadoFormulario.nuevo Then
                 bus_equipo.a_str_filtros = "equ_estadoEquipo_activo='True'"
                 bus_equipo.s_enlazar()
             Else

@@ -151,9 +151,9 @@ Partial Class controles_seg_doc_documento_solicitud
                 ' day. For example, 05/03/2024 gives 05/03/2024 00:00 to 05/03/2024 23:59.
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fecha_fh] >= convert(smalldatetime, '" + Format(CType(fec_fecha_fh, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
                 ' Builds the text of the same day at 23:59 so the upper bound covers the whole
-                ' day. The value comes from ToString and is parsed back by Convert.ToDateTime, and
+                ' day. The value comes from ToShortDateString and is parsed back by Convert.ToDateTime, and
                 ' both use the current culture, so the two must agree on the date layout.
-                sq = CType(fec_fecha_fh, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fecha_fh, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 ' This writes 23:59 back into the control's selected value, so the control keeps
                 ' showing the end of the day after the filter is built.
@@ -166,7 +166,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fecha_fh] <= convert(smalldatetime, '" + Format(CType(fec_fecha_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
             Else
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fecha_fh] >= convert(smalldatetime, '" + Format(CType(fec_fecha_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
-                sq = CType(fec_fecha_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fecha_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 CType(fec_fecha_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada = Convert.ToDateTime(sq)
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fecha_fh] <= convert(smalldatetime, '" + Format(CType(fec_fecha_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
@@ -191,7 +191,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechasugerida_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechasugerida_ff, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
             Else
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechasugerida_fh] >= convert(smalldatetime, '" + Format(CType(fec_fechasugerida_ff, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
-                sq = CType(fec_fechasugerida_ff, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fechasugerida_ff, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 CType(fec_fechasugerida_ff, samm_controles.fechaAvanzada).FechaSeleccionada = Convert.ToDateTime(sq)
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechasugerida_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechasugerida_ff, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
@@ -202,7 +202,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechasugerida_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechasugerida_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
             Else
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechasugerida_fh] >= convert(smalldatetime, '" + Format(CType(fec_fechasugerida_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
-                sq = CType(fec_fechasugerida_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fechasugerida_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 CType(fec_fechasugerida_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada = Convert.ToDateTime(sq)
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechasugerida_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechasugerida_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
@@ -227,7 +227,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaLimite_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechaLimite_fh, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
             Else
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaLimite_fh] >= convert(smalldatetime, '" + Format(CType(fec_fechaLimite_fh, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
-                sq = CType(fec_fechaLimite_fh, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fechaLimite_fh, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 CType(fec_fechaLimite_fh, samm_controles.fechaAvanzada).FechaSeleccionada = Convert.ToDateTime(sq)
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaLimite_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechaLimite_fh, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
@@ -238,7 +238,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaLimite_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechaLimite_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
             Else
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaLimite_fh] >= convert(smalldatetime, '" + Format(CType(fec_fechaLimite_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
-                sq = CType(fec_fechaLimite_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fechaLimite_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 CType(fec_fechaLimite_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada = Convert.ToDateTime(sq)
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaLimite_fh] <= convert(smalldatetime, '" + Format(CType(fec_fechaLimite_fh_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy HH:mm") + "',103)"
@@ -265,7 +265,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaCierre_ff] <= convert(smalldatetime, '" + Format(CType(fec_fechaCierre_ff, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy") + "',103)"
             Else
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaCierre_ff] >= convert(smalldatetime, '" + Format(CType(fec_fechaCierre_ff, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy") + "',103)"
-                sq = CType(fec_fechaCierre_ff, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fechaCierre_ff, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 CType(fec_fechaCierre_ff, samm_controles.fechaAvanzada).FechaSeleccionada = Convert.ToDateTime(sq)
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaCierre_ff] <= convert(smalldatetime, '" + Format(CType(fec_fechaCierre_ff, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy") + "',103)"
@@ -276,7 +276,7 @@ Partial Class controles_seg_doc_documento_solicitud
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaCierre_ff] <= convert(smalldatetime, '" + Format(CType(fec_fechaCierre_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy") + "',103)"
             Else
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaCierre_ff] >= convert(smalldatetime, '" + Format(CType(fec_fechaCierre_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy") + "',103)"
-                sq = CType(fec_fechaCierre_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToString().Trim("0").Trim(":").Trim("0")
+                sq = CType(fec_fechaCierre_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada.ToShortDateString()
                 sq += " 23:59"
                 CType(fec_fechaCierre_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada = Convert.ToDateTime(sq)
                 str_sql_where = str_sql_where + " and [doc_documento_solicitud_fechaCierre_ff] <= convert(smalldatetime, '" + Format(CType(fec_fechaCierre_ff_bus, samm_controles.fechaAvanzada).FechaSeleccionada, "dd/MM/yyyy") + "',103)"

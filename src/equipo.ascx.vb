@@ -212,8 +212,8 @@ Partial Class controles_seg_cat_catalogo_equipo
         bus_marca.s_limpiar()
         txt_garantiaDias.Text = ""
         txt_garantiaHoras.Text = ""
-        ' ClearSelection empties the radio selection (under Mono, assigning Nothing leaves it).
-        rbl_manejaHorometro.ClearSelection()
+        ' Assigning Nothing clears the radio selection.
+        rbl_manejaHorometro.SelectedValue = Nothing
 
         txt_catalogo_codigo.Text = ""
         bus_familia.s_limpiar()
@@ -221,10 +221,10 @@ Partial Class controles_seg_cat_catalogo_equipo
         txt_codigoInventario.Text = ""
         txt_precioVenta.Text = ""
         txt_tiempoConsecucion.Text = ""
-        rbl_esNacional.ClearSelection()
+        rbl_esNacional.SelectedValue = Nothing
         bus_impuesto.s_limpiar()
         txt_descripcion.Texto = ""
-        rbl_bloquearCostear.ClearSelection()
+        rbl_bloquearCostear.SelectedValue = Nothing
     End Sub
 
     '/*

@@ -396,7 +396,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
                     End If
                     ' The label is only written when the top branch is reached, so lbl_patch holds
                     ' no partial path while walking.
-                    lbl_patch.Text = "/" & segundo_int
+                    lbl_patch.Text = segundo_int
                     primer_int = l_dtt_sucursales.Rows(0).Item("id_sucursal")
                 End If
             End If

@@ -82,7 +82,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
                                     lbl_mensaje.Text = res_mensajes.errorGuardar & ": " & str_msgError
                                     Exit Sub
                                 End If
-                                If a_enu_estadoFormulario Then
+                                If a_enu_estadoFormulario = enu_estadoFormulario.nuevo Or a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                                     Dim int_idEquipoActual As Integer
                                     int_idEquipoActual = ol_solicitud.a_int_id_equipo
                                     If str_msgError = "" AndAlso Equipo.f_bol_manejaHorometro(ol_equipo.a_int_id_catalogo_equipo) Then
@@ -202,11 +202,8 @@ Partial Public Class controles_seg_doc_documento_solicitud
                     str_msgError = ol_solicitud.f_strInsertar(samm_web.web.f_str_licencia(True), samm_web.web.f_str_empresaActual, Nothing)
 
                 End If
-                If str_msgError = "" Then
-                    Dim int_nuevonumero As Integer
-                    str_msgError = samm_web.FormularioDocumento.f_str_accionesAlCrearDocumento(a_int_idRegistroDuplicar, ol_solicitud.a_int_id, int_nuevonumero)
-                    ' Shows the number returned by the creation actions.
-                    txt_documento_numero.Text = int_nuevonumero
+                ' Only after an insert (a draft has no id yet); the creation actions run once, below.
+                If str_msgError = "" AndAlso ol_solicitud.a_int_id > 0 Then
                     ol_solicitud.a_int_id_equipo = bus_equipo.ValorSeleccionado
                     ' This second pass over the same settings runs after the insert, so the
                     ' hour-meter update is recorded against the new document id.
@@ -260,12 +257,12 @@ Partial Public Class controles_seg_doc_documento_solicitud
 
         ' Traceability is rewritten only when the equipment differs from the one loaded at the
         ' start.
-        If int_idEquipo <> ol_solicitud.a_int_id_equipo And str_msgError = "" Then
+        If int_idEquipo <> ol_solicitud.a_int_id_equipo And str_msgError = "" And ol_solicitud.a_int_id > 0 Then
             'actualizar trazabilidad
             str_msgError = Equipo.f_str_actualizarTrazabilidadDocumento(ol_solicitud.a_int_id, ol_solicitud.a_int_id_equipo, ol_solicitud.a_int_id_sucursal, samm_web.web.f_str_empresaActual("equ_trazabilidad"), samm_web.web.f_str_licencia(True), samm_web.web.f_int_usuarioActual)
         End If
         ' A non-empty selection replaces the document's linked contacts with the chosen ids.
-        If str_msgError = "" And busContactos.ValorSeleccionado <> "" Then
+        If str_msgError = "" And busContactos.ValorSeleccionado <> "" And ol_solicitud.a_int_id > 0 Then
             Dim ol_dst_docContacto As New doc_documento_contacto(samm_web.web.f_int_usuarioActual)
             str_msgError = ol_dst_docContacto.f_str_actualizarXdocumento(Miscelanea.f_intV_crearLista(busContactos.ValorSeleccionado), ol_solicitud.a_int_id, samm_web.web.f_str_empresaActual("doc_documento"), samm_web.web.f_str_licencia(True))
         End If

@@ -646,10 +646,9 @@ Partial Public Class controles_seg_ter_tercero
                 End If
 
             End If
-            ' The result of assigning price lists replaces v_str_guardarRegistro. From here on,
-            ' only this call's outcome decides whether the quotation, the sectors and the final
-            ' check go ahead.
-            If ter_tercero.a_int_id > 0 Then
+            ' Price lists are assigned only after a clean insert, contact and branch, so an earlier
+            ' error is kept and stops the quotation, the sectors and the save.
+            If ter_tercero.a_int_id > 0 AndAlso v_str_guardarRegistro = "" Then
                 v_str_guardarRegistro = New Tercero().f_str_asignarListasTercero(ter_tercero.a_int_id, bus_listaprecios.ValorSeleccionado, web.f_int_usuarioActual(), web.f_str_empresaActual(), web.f_str_licencia(True))
             End If
         Else
@@ -657,9 +656,9 @@ Partial Public Class controles_seg_ter_tercero
                 v_str_guardarRegistro = New Tercero().f_str_asignarListasTercero(ter_tercero.a_int_id, bus_listaprecios.ValorSeleccionado, web.f_int_usuarioActual(), web.f_str_empresaActual(), web.f_str_licencia(True))
             End If
 
-            ' On update, the price lists are written first. The result of f_strActualizar then
-            ' replaces their result, so only the update's message reaches the later checks.
-            v_str_guardarRegistro = ter_tercero.f_strActualizar(Nothing)
+            ' On update, the price lists are written first; the record is updated only when they
+            ' were, so a price-list error is kept.
+            If v_str_guardarRegistro = "" Then v_str_guardarRegistro = ter_tercero.f_strActualizar(Nothing)
         End If
 
         ' This runs only for a newly created record marked as a prospect, and only if every

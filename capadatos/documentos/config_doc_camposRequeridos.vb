@@ -2,8 +2,8 @@ Namespace capadatos.samm_datos
 
     ''' <summary>
     ''' Required fields of the document forms (table config_doc_camposRequeridos): one row per
-    ''' field key (columna) and document type. The forms reach it as camposRequeridosEntrada and
-    ''' camposRequeridosAlqui (project imports of src/obtetor.vbproj).
+    ''' field key (columna) and document type. The forms reach it as camposRequeridosSol,
+    ''' camposRequeridosEntrada and camposRequeridosAlqui (project imports of src/obtetor.vbproj).
     ''' </summary>
     Public NotInheritable Class config_doc_camposRequeridos
 

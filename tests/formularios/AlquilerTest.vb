@@ -52,7 +52,7 @@ Public Class AlquilerTest
         Assert.Equal(0, Contar("R" & clave))
         Assert.Contains("EQ-F8B-ALQ", s.Html)
 
-        ' A second rental without a source, then search by code.
+        ' A second rental without a source and its copy, then search by code.
         s.Abrir("/forms/doc/doc_documento_alquiler.aspx")
         datos("txt_alquiler_codigo") = "B" & clave
         datos("bus_tercero$drpListado") = "2"
@@ -61,6 +61,9 @@ Public Class AlquilerTest
         datos("fec_fechaCompromiso_ff$txt_fecha") = Date.Today.ToString("dd/MM/yyyy")
         s.Enviar(datos, "imbGuardar")
         Assert.Equal(1, Contar("B" & clave))
+        s.Enviar(Nothing, "btn_duplicar")
+        s.Enviar(Nothing, "imbGuardar")
+        Assert.Equal(2, Contar("B" & clave))
         s.Enviar(Nothing, "btn_buscar")
         s.Enviar(New Dictionary(Of String, String) From {{"txt_alquiler_codigo", "A" & clave}}, "imbGuardar")
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
@@ -72,9 +75,6 @@ Public Class AlquilerTest
         s.Enviar(New Dictionary(Of String, String) From {{"txt_alquiler", "Cambiado " & clave}}, "imbGuardar")
         Assert.Equal("Cambiado " & clave, Conexion.f_obj_escalar("select `documento.alquiler` from `doc_documento.alquiler` where id=@p0", id).ToString())
 
-        s.Enviar(Nothing, "btn_duplicar")
-        s.Enviar(Nothing, "imbGuardar")
-        Assert.Equal(2, Contar("A" & clave))
 
         ' Saving with the client empty shows the message and saves nothing.
         s.Enviar(Nothing, "btn_nuevo")

@@ -49,6 +49,10 @@ Public Class EntradaTest
         s.Enviar(Nothing, "btn_duplicar")
         s.Enviar(Nothing, "imbGuardar")
         Assert.Equal(2, Contar(asunto))
+        ' The copy takes its own number and the source's contact, once.
+        Dim copia = CInt(Conexion.f_obj_escalar("select max(id) from `doc_documento.entrada` where asunto=@p0", asunto))
+        Assert.NotEqual(CInt(doc("documento_numero")), CInt(Conexion.f_obj_escalar("select documento_numero from doc_documento where id=@p0", copia)))
+        Assert.Equal(1, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento_contacto where active=1 and id_documento=@p0 and id_contacto=1", copia)))
 
         ' Saving with the date empty shows the message and saves nothing.
         s.Enviar(Nothing, "btn_nuevo")

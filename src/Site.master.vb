@@ -46,7 +46,8 @@ Public Class Site
         If Val(Request.QueryString("id")) > 0 Then
             s_enlazar(CInt(Val(Request.QueryString("id"))))
         Else
-            s_nuevo()
+            ' A new record: the form's own first-load setup (defaults, preselections) stays.
+            frm.a_enu_estadoFormulario = If(frm.a_bln_puedeCrear, enu_estadoFormulario.nuevo, enu_estadoFormulario.visualizacion)
         End If
         s_llenarGrilla("1=1")
     End Sub

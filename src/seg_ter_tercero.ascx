@@ -35,7 +35,7 @@
         <td><uc:busquedaAvanzada ID="bus_formaPago" runat="server" tabla="doc_formaPago" campoTexto="formaPago" /></td></tr>
     <tr><td><asp:Label ID="lbl_fechaEntrega" runat="server" AssociatedControlID="txt_fechaEntrega" CssClass="lbl" /></td>
         <td><asp:TextBox ID="txt_fechaEntrega" runat="server" CssClass="txt_entero" MaxLength="9" />
-            <asp:RequiredFieldValidator ID="rfv_subtotal" runat="server" ControlToValidate="txt_fechaEntrega" Display="Dynamic" Text="*" ErrorMessage="Fecha de entrega" Enabled="false" Visible="false" />
+            <asp:RequiredFieldValidator ID="rfv_subtotal" runat="server" ControlToValidate="txt_fechaEntrega" Display="Dynamic" Text="*" ErrorMessage="Fecha de entrega" Enabled="false" />
             <ajaxToolkit:FilteredTextBoxExtender ID="ftb_subtotal" runat="server" TargetControlID="txt_fechaEntrega" FilterType="Numbers" /></td></tr>
     <tr><td><asp:Label ID="lbl_id_naturalezaTercero" runat="server" CssClass="lblobligatorio" /></td>
         <td><uc:busquedaAvanzada ID="bus_naturalezaTercero" runat="server" tabla="ter_naturalezaTercero" campoTexto="naturalezaTercero" /></td></tr>

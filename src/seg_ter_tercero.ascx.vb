@@ -346,6 +346,7 @@ Partial Public Class controles_seg_ter_tercero
         ' The value is reset before s_enlazar so the rebinding starts from an empty selection.
         bus_sector.ValorSeleccionado = ""
         bus_sector.s_enlazar()
+        bus_listaprecios.ValorSeleccionado = ""
         rbl_esCliente.SelectedValue = Nothing
         rbl_esProveedor.SelectedValue = Nothing
         rbl_esTransportador.SelectedValue = Nothing

@@ -52,3 +52,21 @@ function eval_enter(e, idBoton, idMensaje) {
   if (b) b.click();
   return false;
 }
+// Third parties: a prospect (no other role) needs only name, contact and phone; any other role
+// needs the full set. Switches the validators and the labels' style on the client, as the server does.
+function obligatoriosTipoTercero(rblCliente, rblProveedor, rblFabricante, rblTransportador, rblProspecto,
+    rfvNombreCorto, rfvDireccion, rfvCliente, rfvProveedor, rfvTransportador, rfvFabricante, rfvNit,
+    rfvZona, rfvEstado, rfvNaturaleza, rfvContacto, lblNombreCorto, lblNit, lblZona, lblEstado,
+    lblNaturaleza, lblDireccion, lblContacto, lblCliente, lblFabricante, lblProveedor, lblTransportador, revNit) {
+  function valor(id) { var l = document.getElementById(id); var c = l ? l.querySelector('input:checked') : null; return c ? c.value : ''; }
+  function activar(id, si) { var v = document.getElementById(id); if (v && typeof ValidatorEnable == 'function') ValidatorEnable(v, si); }
+  function estilo(id, obligatorio) { var l = document.getElementById(id); if (l) l.className = obligatorio ? 'lblobligatorio' : 'lbl'; }
+  var otros = [rblCliente, rblProveedor, rblFabricante, rblTransportador].every(function (id) { return valor(id) == '0' || valor(id) == ''; });
+  var normal = !(otros && valor(rblProspecto) == '1');
+  [rfvNombreCorto, rfvNit, rfvZona, rfvEstado, rfvNaturaleza, rfvDireccion, rfvCliente, rfvProveedor, rfvTransportador, rfvFabricante].forEach(function (id) { activar(id, normal); });
+  if (!normal) activar(revNit, false);
+  [lblNombreCorto, lblNit, lblZona, lblEstado, lblNaturaleza, lblDireccion].forEach(function (id) { estilo(id, normal); });
+  [lblCliente, lblFabricante, lblProveedor, lblTransportador].forEach(function (id) { estilo(id, normal); });
+  estilo(lblContacto, !normal);
+  activar(rfvContacto, !normal);
+}

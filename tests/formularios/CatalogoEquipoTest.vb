@@ -25,7 +25,7 @@ Public Class CatalogoEquipoTest
         ' A second item with the same inventory code is refused; with its own code it is saved.
         s.Enviar(Nothing, "btn_nuevo")
         Dim segundo = New Dictionary(Of String, String) From {{"txt_catalogo_equipo", otro}, {"txt_codigoInventario", "IA-" & clave}, {"txt_catalogo_codigo", "CB"},
-                 {"bus_marca$drpListado", marca}, {"rbl_esNacional", "0"}, {"txt_descripcion$txt_texto", ""}}
+                 {"bus_marca$drpListado", marca}, {"rbl_esNacional", "0"}}
         s.Enviar(segundo, "imbGuardar")
         Assert.Equal(0, Contar(otro))
         Assert.Contains(Resources.res_mensajes.codigoNoValido, s.Html)
@@ -34,25 +34,25 @@ Public Class CatalogoEquipoTest
         Assert.Equal(1, Contar(otro))
 
         s.Enviar(Nothing, "btn_buscar")
-        s.Enviar(New Dictionary(Of String, String) From {{"bus_familia$drpListado", raiz}, {"txt_catalogo_equipo", clave}, {"txt_descripcion$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"bus_familia$drpListado", raiz}, {"txt_catalogo_equipo", clave}}, "imbGuardar")
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
         Assert.Contains(equipo, grilla)
         Assert.DoesNotContain(otro, grilla)
 
         s.ElegirFila(0)
         Assert.Equal(equipo, s.Valor("txt_catalogo_equipo"))
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_garantiaHoras", "500"}, {"txt_descripcion$txt_texto", "Prueba"}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_garantiaHoras", "500"}}, "imbGuardar")
         Assert.Equal(500, CInt(Conexion.f_obj_escalar("select garantiaHoras from `cat_catalogo.equipo` where `catalogo.equipo`=@p0", equipo)))
         Assert.Equal(1, Contar(equipo))
 
         s.Enviar(Nothing, "btn_duplicar")
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_codigoInventario", "IC-" & clave}, {"txt_descripcion$txt_texto", "Prueba"}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_codigoInventario", "IC-" & clave}}, "imbGuardar")
         Assert.Equal(2, Contar(equipo))
 
         s.Enviar(Nothing, "btn_nuevo")
         Dim antes = CInt(Conexion.f_obj_escalar("select count(*) from cat_catalogo"))
         s.Enviar(New Dictionary(Of String, String) From {{"txt_catalogo_equipo", ""}, {"txt_codigoInventario", "ID-" & clave}, {"txt_catalogo_codigo", "CD"},
-                 {"bus_marca$drpListado", marca}, {"rbl_esNacional", "0"}, {"txt_descripcion$txt_texto", ""}}, "imbGuardar")
+                 {"bus_marca$drpListado", marca}, {"rbl_esNacional", "0"}}, "imbGuardar")
         Assert.Equal(antes, CInt(Conexion.f_obj_escalar("select count(*) from cat_catalogo")))
         Assert.Contains(Resources.res_mensajes.camposObligatorios, s.Html)
     End Sub

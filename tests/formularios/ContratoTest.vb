@@ -16,10 +16,9 @@ Public Class ContratoTest
         Conexion.f_int_ejecutar("insert into ter_tercero (tercero, tercero_codigo, esProveedor, id_estadoTercero, eid, uid, active) values (@p0, @p1, 1, 1, 1, '', 1)", "Proveedor " & clave, "PR" & clave)
         Dim proveedor = Conexion.f_obj_escalar("select id from ter_tercero where tercero_codigo=@p0", "PR" & clave).ToString()
         Dim datos = New Dictionary(Of String, String) From {
-            {"bus_tercero$drpListado", "2"},
+            {"bus_tercero$drpListado", Conexion.f_obj_escalar("select min(id) from ter_tercero where esCliente=1").ToString()},
             {"bus_tipoContrato$drpListado", Conexion.f_obj_escalar("select min(id) from cnt_tipoContrato").ToString()},
-            {"bus_periodoContrato$drpListado", Conexion.f_obj_escalar("select min(id) from cnt_periodoContrato").ToString()},
-            {"txt_condiciones$txt_texto", ""}}
+            {"bus_periodoContrato$drpListado", Conexion.f_obj_escalar("select min(id) from cnt_periodoContrato").ToString()}}
         Dim s As New Sitio()
         s.Abrir("/forms/cnt/cnt_contrato.aspx")
         s.Enviar(New Dictionary(Of String, String)(datos) From {{"txt_contrato", contrato}, {"txt_numero", "N1-" & clave}, {"txt_totalContrato", "1500"},
@@ -41,19 +40,19 @@ Public Class ContratoTest
 
         ' Search by number finds the first and not the second; open it, change the code, save.
         s.Enviar(Nothing, "btn_buscar")
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_numero", "N1-" & clave}, {"txt_condiciones$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_numero", "N1-" & clave}}, "imbGuardar")
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
         Assert.Contains(contrato, grilla)
         Assert.DoesNotContain(otro, grilla)
         s.ElegirFila(0)
         Assert.Equal(contrato, s.Valor("txt_contrato"))
         Assert.Equal("01/02/2025", s.Valor("fec_fechaInicio_ff$txt_fecha"))
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_contrato_codigo", "CC"}, {"txt_condiciones$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_contrato_codigo", "CC"}}, "imbGuardar")
         Assert.Equal("CC", Conexion.f_obj_escalar("select contrato_codigo from cnt_contrato where contrato=@p0", contrato).ToString())
         Assert.Equal(1, Contar(contrato))
 
         s.Enviar(Nothing, "btn_duplicar")
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_condiciones$txt_texto", ""}}, "imbGuardar")
+        s.Enviar(Nothing, "imbGuardar")
         Assert.Equal(2, Contar(contrato))
 
         s.Enviar(Nothing, "btn_nuevo")

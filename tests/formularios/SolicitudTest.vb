@@ -1,0 +1,65 @@
+Imports System.Text.RegularExpressions
+Imports capadatos.Acceso_datos
+
+''' <summary>The service request form, driven over HTTP as a person would (seed rows in db/97_f8a.sql).</summary>
+Public Class SolicitudTest
+
+    Private Shared Function Contar(ByVal p_motivo As String) As Integer
+        Return CInt(Conexion.f_obj_escalar("select count(*) from `doc_documento.solicitud` where motivoServicio=@p0", p_motivo))
+    End Function
+
+    <Fact>
+    Public Sub CreaConPrioridadBuscaPorFechasAbreCambiaDuplicaYValida()
+        Dim s As New Sitio()
+        Dim motivo = "No arranca " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ot = CInt(Conexion.f_obj_escalar("select id from doc_documento where documento_codigo='OT-F8A'"))
+        Dim equipo = CInt(Conexion.f_obj_escalar("select id from equ_equipo where equipo_serial='EQ-F8A-GEN'"))
+        Dim alta = Conexion.f_dtt_consultar("select id, tiempoRespuesta from doc_prioridadDocumento where id_tipoDocumento=1 and prioridadDocumento_codigo='ALT'").Rows(0)
+
+        ' From the work order (src) and subtype 1 (st): its client, branch, equipment and priority
+        ' (by code) come filled in, and the deadline is the date plus the priority's hours.
+        s.Abrir("/forms/doc/doc_documento_solicitud.aspx?src=" & ot & "&st=1")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_notas$txt_texto", motivo}, {"fec_fechasugerida_ff$txt_fecha", Date.Today.AddDays(1).ToString("dd/MM/yyyy")}, {"busContactos$lstListado", "1"}}, "imbGuardar")
+        Assert.Equal(1, Contar(motivo))
+        Dim id = CInt(Conexion.f_obj_escalar("select id from `doc_documento.solicitud` where motivoServicio=@p0", motivo))
+        Dim doc = Conexion.f_dtt_consultar("select d.*, s.id_sucursal, s.id_equipo from doc_documento d join `doc_documento.solicitud` s on s.id=d.id where d.id=@p0", id).Rows(0)
+        Assert.Equal(ot, CInt(doc("id_documento")))
+        Assert.Equal(2, CInt(doc("id_tercero_cliente")))
+        Assert.Equal(2, CInt(doc("id_sucursal")))
+        Assert.Equal(equipo, CInt(doc("id_equipo")))
+        Assert.Equal(CInt(alta("id")), CInt(doc("id_prioridadDocumento")))
+        Assert.Equal(CDate(doc("fecha_fh")).AddHours(CInt(alta("tiempoRespuesta"))), CDate(doc("fechaLimite_fh")))
+        Assert.Equal("SOL", doc("prefijo").ToString())
+        Dim numero = CInt(doc("documento_numero"))
+        Assert.True(numero > 0)
+        Assert.Equal(1, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento_contacto where active=1 and id_documento=@p0 and id_contacto=1", id)))
+        ' The equipment's hour-meter reading is recorded against the request (traceability).
+        Assert.Equal(1, CInt(Conexion.f_obj_escalar("select count(*) from equ_trazabilidad where id_documento=@p0 and id_equipo=@p1 and horometro>0", id, equipo)))
+
+        ' Search on the date range finds it (the newest row), not the January request.
+        s.Enviar(Nothing, "btn_buscar")
+        s.Enviar(New Dictionary(Of String, String) From {{"fec_fecha_fh$txt_fecha", Date.Today.AddDays(-1).ToString("dd/MM/yyyy")}, {"fec_fecha_fh_bus$txt_fecha", Date.Today.AddDays(1).ToString("dd/MM/yyyy")}}, "imbGuardar")
+        Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
+        Assert.Contains(motivo, grilla)
+        Assert.DoesNotContain("Revisión de compresor", grilla)
+
+        ' Opened from the grid, changed and saved.
+        s.ElegirFila(Regex.Matches(grilla, "Select\$").Count - 1)
+        Assert.Equal(CStr(numero), s.Valor("txt_documento_numero"))
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_telefono", "3001234567"}}, "imbGuardar")
+        Assert.Equal("3001234567", Conexion.f_obj_escalar("select telefono from `doc_documento.solicitud` where id=@p0", id).ToString())
+
+        ' The copy is a new request with its own number.
+        s.Enviar(Nothing, "btn_duplicar")
+        s.Enviar(Nothing, "imbGuardar")
+        Assert.Equal(2, Contar(motivo))
+        Assert.NotEqual(numero, CInt(Conexion.f_obj_escalar("select documento_numero from doc_documento where id=(select max(id) from `doc_documento.solicitud` where motivoServicio=@p0)", motivo)))
+
+        ' A new request (not from a document) without a client shows the message and saves nothing.
+        s.Abrir("/forms/doc/doc_documento_solicitud.aspx")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_notas$txt_texto", motivo}, {"fec_fechasugerida_ff$txt_fecha", Date.Today.ToString("dd/MM/yyyy")}}, "imbGuardar")
+        Assert.Equal(2, Contar(motivo))
+        Assert.Contains(Resources.res_mensajes.camposObligatorios, s.Html)
+    End Sub
+
+End Class

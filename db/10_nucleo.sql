@@ -332,7 +332,7 @@ CREATE VIEW view_seg_cargo AS SELECT * FROM `seg_cargo`;
 CREATE VIEW view_seg_perfil AS SELECT * FROM `seg_perfil`;
 CREATE VIEW view_seg_perfil_subtipoDocumento AS SELECT * FROM `seg_perfil_subtipoDocumento`;
 CREATE VIEW view_seg_sesion AS SELECT * FROM `seg_sesion`;
-CREATE VIEW view_seg_usuario AS SELECT u.*, c.cargo AS seg_cargo_cargo
+CREATE VIEW view_seg_usuario AS SELECT u.*, COALESCE(c.cargo, '') AS seg_cargo_cargo
 FROM seg_usuario u LEFT JOIN seg_cargo c ON c.id = u.id_cargo;
 CREATE VIEW view_cat_catalogo AS SELECT * FROM `cat_catalogo`;
 CREATE VIEW view_cat_catalogo_equipo AS SELECT e.*,

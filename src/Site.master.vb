@@ -43,7 +43,8 @@ Public Class Site
         v_seg.s_setPermisos(web.f_str_rolActual())
         frm.a_bln_puedeCrear = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "crear")
         frm.a_bln_puedeEditar = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "editar")
-        If Val(Request.QueryString("id")) > 0 Then
+        If Val(Request.QueryString("id")) > 0 OrElse Request.QueryString("id") = "0" Then
+            ' ?id=0 asks a document form for its draft (s_enlazar(0) restores it).
             s_enlazar(CInt(Val(Request.QueryString("id"))))
         Else
             ' A new record: the form's own first-load setup (defaults, preselections) stays.

@@ -104,4 +104,4 @@
 </asp:Panel>
 <asp:Label ID="lbl_mensaje" runat="server" CssClass="lbl_mensaje" EnableViewState="false" />
 <asp:ValidationSummary ID="vlsFormulario" runat="server" ValidationGroup="form" />
-<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.png" AlternateText="Guardar" ValidationGroup="form" />
+<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.svg" AlternateText="Guardar" ValidationGroup="form" />

@@ -36,4 +36,4 @@
 </asp:Panel>
 <asp:ValidationSummary ID="vlsFormulario" runat="server" ValidationGroup="form" />
 <asp:ValidationSummary ID="ValidationSummary1" runat="server" />
-<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.png" AlternateText="Guardar" ValidationGroup="form" />
+<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.svg" AlternateText="Guardar" ValidationGroup="form" />

@@ -67,4 +67,4 @@
 <asp:ValidationSummary ID="vlsFormulario" runat="server" ValidationGroup="form" />
 <asp:Label ID="lbl_men" runat="server" CssClass="lbl_mensaje" />
 <asp:Label ID="lbl_mensaje" runat="server" CssClass="lbl_mensaje" />
-<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.png" AlternateText="Guardar" ValidationGroup="form" />
+<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.svg" AlternateText="Guardar" ValidationGroup="form" />

@@ -52,4 +52,4 @@
   <asp:Label ID="lbl_mensaje" runat="server" CssClass="lbl_mensaje" />
 </asp:Panel>
 <asp:ValidationSummary ID="vlsFormulario" runat="server" />
-<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.png" AlternateText="Guardar" />
+<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.svg" AlternateText="Guardar" />

@@ -65,4 +65,4 @@
   </table>
 </asp:Panel>
 <asp:ValidationSummary ID="vlsFormulario" runat="server" ValidationGroup="form" />
-<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.png" AlternateText="Guardar" ValidationGroup="form" />
+<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.svg" AlternateText="Guardar" ValidationGroup="form" />

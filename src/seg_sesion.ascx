@@ -16,4 +16,4 @@
   </table>
 </asp:Panel>
 <asp:ValidationSummary ID="vlsFormulario" runat="server" />
-<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.png" AlternateText="Guardar" />
+<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.svg" AlternateText="Guardar" />

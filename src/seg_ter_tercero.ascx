@@ -83,4 +83,4 @@
 </asp:Panel>
 <asp:ValidationSummary ID="vlsFormulario" runat="server" />
 <asp:Label ID="lbl_mensaje" runat="server" CssClass="lbl_mensaje" />
-<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.png" AlternateText="Guardar" />
+<samm:BotonImagen ID="imbGuardar" runat="server" ImageUrl="~/css/guardar.svg" AlternateText="Guardar" />

@@ -43,12 +43,13 @@ Public Class Site
         v_seg.s_setPermisos(web.f_str_rolActual())
         frm.a_bln_puedeCrear = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "crear")
         frm.a_bln_puedeEditar = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "editar")
-        If Val(Request.QueryString("id")) > 0 OrElse Request.QueryString("id") = "0" Then
-            ' ?id=0 asks a document form for its draft (s_enlazar(0) restores it).
+        If Val(Request.QueryString("id")) > 0 Then
             s_enlazar(CInt(Val(Request.QueryString("id"))))
         Else
             ' A new record: the form's own first-load setup (defaults, preselections) stays.
             frm.a_enu_estadoFormulario = If(frm.a_bln_puedeCrear, enu_estadoFormulario.nuevo, enu_estadoFormulario.visualizacion)
+            ' ?id=0 asks a document form for its draft (s_enlazar(0) restores it).
+            If Request.QueryString("id") = "0" Then s_enlazar(0)
         End If
         s_llenarGrilla("1=1")
     End Sub

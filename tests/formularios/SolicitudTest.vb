@@ -62,4 +62,18 @@ Public Class SolicitudTest
         Assert.Contains(Resources.res_mensajes.camposObligatorios, s.Html)
     End Sub
 
+    <Fact>
+    Public Sub SubtipoConAtributosObligatoriosGuardaBorradorYLoReabre()
+        Dim s As New Sitio()
+        Dim motivo = "Borrador " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ot = CInt(Conexion.f_obj_escalar("select id from doc_documento where documento_codigo='OT-F8A'"))
+        ' Subtype 15 has a mandatory attribute: the request goes to the user's draft file, not to the table.
+        s.Abrir("/forms/doc/doc_documento_solicitud.aspx?src=" & ot & "&st=15")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_notas$txt_texto", motivo}, {"fec_fechasugerida_ff$txt_fecha", Date.Today.AddDays(1).ToString("dd/MM/yyyy")}}, "imbGuardar")
+        Assert.Equal(0, Contar(motivo))
+        ' ?id=0 reopens the draft.
+        s.Abrir("/forms/doc/doc_documento_solicitud.aspx?id=0")
+        Assert.Contains(motivo, s.Html)
+    End Sub
+
 End Class

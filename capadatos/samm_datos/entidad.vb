@@ -177,7 +177,7 @@ Namespace capadatos.samm_datos
             Return v_obj
         End Function
 
-        Private Shared Function f_obj_empresa(p_str_empresa As String) As Object
+        Friend Shared Function f_obj_empresa(p_str_empresa As String) As Object
             If String.IsNullOrEmpty(p_str_empresa) OrElse p_str_empresa.Trim() = "" Then Return DBNull.Value
             Dim v_int As Integer
             If Integer.TryParse(p_str_empresa.Trim(), NumberStyles.Integer, CultureInfo.InvariantCulture, v_int) Then Return v_int
@@ -192,7 +192,7 @@ Namespace capadatos.samm_datos
         ''' Runs p_sub on the transaction given (its connection), or on a new connection and
         ''' transaction committed at the end. "" = done, else the error text (rolled back).
         ''' </summary>
-        Protected Shared Function f_str_enTransaccion(p_trn As System.Data.Common.DbTransaction, p_sub As Action(Of MySqlConnection, MySqlTransaction)) As String
+        Protected Friend Shared Function f_str_enTransaccion(p_trn As System.Data.Common.DbTransaction, p_sub As Action(Of MySqlConnection, MySqlTransaction)) As String
             Try
                 If p_trn IsNot Nothing Then
                     Dim v_trn As MySqlTransaction = CType(p_trn, MySqlTransaction)

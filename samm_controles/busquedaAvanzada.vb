@@ -339,15 +339,7 @@ Namespace samm_controles
             If Not f_bol_enlazado() OrElse f_str_vs("firma") <> f_str_firma() Then s_enlazar()
             Dim v_lsc As ListControl = p_lsc_listado
             v_lsc.AutoPostBack = a_bol_postBack
-            If textoBocadillo <> "" Then
-                v_lsc.Attributes("onclick") = "javascript:s_mostrarBocadillo(event,'" & textoBocadillo & "')"
-                v_lsc.Attributes("onfocus") = "javascript:s_mostrarBocadillo(event,'" & textoBocadillo & "')"
-                v_lsc.Attributes("onblur") = "javascript: ocultar('tbl_bocadillo');"
-            Else
-                v_lsc.Attributes.Remove("onclick")
-                v_lsc.Attributes.Remove("onfocus")
-                v_lsc.Attributes.Remove("onblur")
-            End If
+            controlCompuesto.s_ponerBocadillo(v_lsc, textoBocadillo)
             Dim v_lbl As Label = TryCast(FindControl("lbl_texto"), Label)
             If v_lbl IsNot Nothing Then
                 v_lbl.Text = HttpUtility.HtmlEncode(a_str_texto)

@@ -10,7 +10,13 @@ Namespace samm_controles
     ''' markup leaves mostrarHora on.
     ''' </summary>
     Public MustInherit Class fechaAvanzada
-        Inherits System.Web.UI.UserControl
+        Inherits controlCompuesto
+
+        Protected Overrides ReadOnly Property p_ctl_principal As Control
+            Get
+                Return p_txt_fecha
+            End Get
+        End Property
 
         Private Const c_str_formatoFecha As String = "dd/MM/yyyy"
         Private Const c_str_formatoHora As String = "HH:mm"
@@ -85,23 +91,6 @@ Namespace samm_controles
             End Get
         End Property
 
-        ' Properties the markup sets before the inner controls exist are applied in OnInit.
-        Private ReadOnly m_lst_pendientes As New List(Of Action)
-
-        Private Function f_bol_pendiente(ByVal p_act As Action) As Boolean
-            If p_txt_fecha IsNot Nothing Then Return False
-            m_lst_pendientes.Add(p_act)
-            Return True
-        End Function
-
-        Protected Overrides Sub OnInit(ByVal e As EventArgs)
-            MyBase.OnInit(e)
-            For Each v_act As Action In m_lst_pendientes
-                v_act()
-            Next
-            m_lst_pendientes.Clear()
-        End Sub
-
         Public Property CssClass As String
             Get
                 Return p_txt_fecha.CssClass
@@ -153,29 +142,11 @@ Namespace samm_controles
             End Set
         End Property
 
-        ''' <summary>Help balloon text; "" removes it.</summary>
-        Public Property TextoBocadillo As String
-            Get
-                Return CStr(If(ViewState("TextoBocadillo"), ""))
-            End Get
-            Set(ByVal value As String)
-                ViewState("TextoBocadillo") = value
-            End Set
-        End Property
-
         Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
             MyBase.OnPreRender(e)
             p_txt_hora.Visible = mostrarHora
             For Each v_txt As TextBox In {p_txt_fecha, p_txt_hora}
-                If TextoBocadillo <> "" Then
-                    v_txt.Attributes("onclick") = "javascript:s_mostrarBocadillo(event,'" & TextoBocadillo & "')"
-                    v_txt.Attributes("onfocus") = "javascript:s_mostrarBocadillo(event,'" & TextoBocadillo & "')"
-                    v_txt.Attributes("onblur") = "javascript: ocultar('tbl_bocadillo');"
-                Else
-                    v_txt.Attributes.Remove("onclick")
-                    v_txt.Attributes.Remove("onfocus")
-                    v_txt.Attributes.Remove("onblur")
-                End If
+                s_ponerBocadillo(v_txt, TextoBocadillo)
             Next
         End Sub
 

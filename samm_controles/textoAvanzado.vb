@@ -5,7 +5,13 @@ Namespace samm_controles
     ''' the attributes the forms put on it (onclick, onfocus, ...) go to the inner box.
     ''' </summary>
     Public Class controles_general_textoAvanzado
-        Inherits System.Web.UI.UserControl
+        Inherits controlCompuesto
+
+        Protected Overrides ReadOnly Property p_ctl_principal As Control
+            Get
+                Return p_txt_texto
+            End Get
+        End Property
 
         Private ReadOnly Property p_txt_texto As TextBox
             Get
@@ -18,23 +24,6 @@ Namespace samm_controles
                 Return CType(FindControl("rfv_texto"), RequiredFieldValidator)
             End Get
         End Property
-
-        ' Properties the markup sets before the inner controls exist are applied in OnInit.
-        Private ReadOnly m_lst_pendientes As New List(Of Action)
-
-        Private Function f_bol_pendiente(ByVal p_act As Action) As Boolean
-            If p_txt_texto IsNot Nothing Then Return False
-            m_lst_pendientes.Add(p_act)
-            Return True
-        End Function
-
-        Protected Overrides Sub OnInit(ByVal e As EventArgs)
-            MyBase.OnInit(e)
-            For Each v_act As Action In m_lst_pendientes
-                v_act()
-            Next
-            m_lst_pendientes.Clear()
-        End Sub
 
         Public Property Texto As String
             Get
@@ -67,16 +56,6 @@ Namespace samm_controles
             End Set
         End Property
 
-        ''' <summary>Help balloon text; "" removes it.</summary>
-        Public Property TextoBocadillo As String
-            Get
-                Return CStr(If(ViewState("TextoBocadillo"), ""))
-            End Get
-            Set(ByVal value As String)
-                ViewState("TextoBocadillo") = value
-            End Set
-        End Property
-
         ''' <summary>
         ''' Renders without indentation: Mono indents the text after the box's opening newline with
         ''' tabs, which a browser posts back as part of the value.
@@ -98,9 +77,7 @@ Namespace samm_controles
                 End If
             Next
             If TextoBocadillo <> "" Then
-                v_txt.Attributes("onclick") = "javascript:s_mostrarBocadillo(event,'" & TextoBocadillo & "')"
-                v_txt.Attributes("onfocus") = "javascript:s_mostrarBocadillo(event,'" & TextoBocadillo & "')"
-                v_txt.Attributes("onblur") = "javascript: ocultar('tbl_bocadillo');"
+                s_ponerBocadillo(v_txt, TextoBocadillo)
             ElseIf Attributes("onclick") Is Nothing Then
                 v_txt.Attributes.Remove("onclick")
                 v_txt.Attributes.Remove("onfocus")

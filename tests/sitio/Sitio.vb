@@ -79,13 +79,18 @@ Public Class Sitio
         End If
         If p_boton <> "" Then
             Dim n = Nombre(p_boton)
-            Dim tag = Regex.Match(Html, "<input\b[^>]*name=""" & Regex.Escape(n) & """[^>]*>").Value
+            Dim tag = Entrada(n)
             If Atributo(tag, "type").ToLower() = "image" Then
                 d(n & ".x") = "1" : d(n & ".y") = "1"
             Else
                 d(n) = Atributo(tag, "value")
             End If
         End If
+        Publicar(d)
+    End Sub
+
+    ''' <summary>Posts these fields to the page's form action.</summary>
+    Private Sub Publicar(ByVal d As Dictionary(Of String, String))
         Dim accion = Regex.Match(Html, "<form\b[^>]*action=""([^""]*)""").Groups(1).Value
         Dim destino = If(accion = "", Url, New Uri(New Uri(Url), WebUtility.HtmlDecode(accion)).ToString())
         Dim r = m_cli.PostAsync(destino, New FormUrlEncodedContent(Pares(d))).Result
@@ -110,17 +115,17 @@ Public Class Sitio
         Dim d = Campos()
         d("__EVENTTARGET") = p_destino
         d("__EVENTARGUMENT") = p_argumento
-        Dim accion = Regex.Match(Html, "<form\b[^>]*action=""([^""]*)""").Groups(1).Value
-        Dim destino = If(accion = "", Url, New Uri(New Uri(Url), WebUtility.HtmlDecode(accion)).ToString())
-        Dim r = m_cli.PostAsync(destino, New FormUrlEncodedContent(Pares(d))).Result
-        Html = r.Content.ReadAsStringAsync().Result
-        If Not r.IsSuccessStatusCode Then Throw New Exception("POST " & destino & ": " & CInt(r.StatusCode) & " " & Html)
+        Publicar(d)
     End Sub
+
+    Private Function Entrada(ByVal p_nombre As String) As String
+        Return Regex.Match(Html, "<input\b[^>]*name=""" & Regex.Escape(p_nombre) & """[^>]*>").Value
+    End Function
 
     ''' <summary>The value of the text box with this id.</summary>
     Public Function Valor(ByVal p_id As String) As String
         Dim n = Nombre(p_id)
-        Dim tag = Regex.Match(Html, "<input\b[^>]*name=""" & Regex.Escape(n) & """[^>]*>").Value
+        Dim tag = Entrada(n)
         Return Atributo(tag, "value")
     End Function
 End Class

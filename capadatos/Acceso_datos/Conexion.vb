@@ -46,19 +46,38 @@ Namespace capadatos.Acceso_datos
         Private Shared ReadOnly s_rgx_convert As New Regex("convert\s*\(\s*smalldatetime\s*,\s*'([^']*)'\s*,\s*103\s*\)", RegexOptions.IgnoreCase)
         Private Shared ReadOnly s_rgx_top As New Regex("\bselect(\s+distinct)?\s+top\s+(\d+)\s+", RegexOptions.IgnoreCase)
         Private Shared ReadOnly s_rgx_flag As New Regex("(=|<>)\s*'(true|false)'", RegexOptions.IgnoreCase)
+        ' A string literal or a parenthesised group (its literals skipped); a chain of them joined by +.
+        Private Const c_str_operando As String = "'(?:[^']|'')*'|\((?>[^()']+|'(?:[^']|'')*'|(?<d>\()|(?<-d>\)))*(?(d)(?!))\)"
+        Private Shared ReadOnly s_rgx_operando As New Regex(c_str_operando)
+        Private Shared ReadOnly s_rgx_concatenacion As New Regex("(?:" & c_str_operando & ")(?:\s*\+\s*(?:" & c_str_operando & "))*")
         Private Shared ReadOnly s_strV_formatosFecha As String() = {"dd/MM/yyyy HH:mm:ss", "dd/MM/yyyy HH:mm", "dd/MM/yyyy", "d/M/yyyy HH:mm:ss", "d/M/yyyy H:mm", "d/M/yyyy HH:mm", "d/M/yyyy"}
 
         ''' <summary>
         ''' The only rewrite of given SQL: convert(smalldatetime,'dd/MM/yyyy[ HH:mm]',103) becomes
         ''' STR_TO_DATE; "top N" in a select list becomes LIMIT N at the end of that select;
-        ''' a flag compared with 'True'/'False' is compared with 1/0.
+        ''' a flag compared with 'True'/'False' is compared with 1/0; string literals and
+        ''' sub-selects joined by + ('%'+(select ...)+'%') become concat(...).
         ''' </summary>
         Public Shared Function f_str_adaptarSql(p_str_sql As String) As String
             If String.IsNullOrEmpty(p_str_sql) Then Return p_str_sql
             Dim v_str_sql As String = s_rgx_convert.Replace(p_str_sql, AddressOf f_str_convertirFecha)
             v_str_sql = f_str_topALimit(v_str_sql)
             v_str_sql = s_rgx_flag.Replace(v_str_sql, Function(m As Match) m.Groups(1).Value & " " & If(m.Groups(2).Value.ToLowerInvariant() = "true", "1", "0"))
-            Return v_str_sql
+            Return s_rgx_concatenacion.Replace(v_str_sql, AddressOf f_str_concatenar)
+        End Function
+
+        ' A chain with a string literal among its operands is a string concatenation in T-SQL;
+        ' the insides of parenthesised operands are adapted too.
+        Private Shared Function f_str_concatenar(p_mat As Match) As String
+            Dim v_lst As New List(Of String)
+            For Each v_mat As Match In s_rgx_operando.Matches(p_mat.Value)
+                Dim v_str As String = v_mat.Value
+                If v_str.StartsWith("(") Then v_str = "(" & s_rgx_concatenacion.Replace(v_str.Substring(1, v_str.Length - 2), AddressOf f_str_concatenar) & ")"
+                v_lst.Add(v_str)
+            Next
+            If v_lst.Count = 1 Then Return v_lst(0)
+            If Not v_lst.Exists(Function(o) o.StartsWith("'")) Then Return String.Join(" + ", v_lst)
+            Return "concat(" & String.Join(", ", v_lst) & ")"
         End Function
 
         Private Shared Function f_str_convertirFecha(p_mat As Match) As String

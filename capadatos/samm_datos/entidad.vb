@@ -170,10 +170,12 @@ Namespace capadatos.samm_datos
             Return Convert.ChangeType(p_obj, p_typ, CultureInfo.InvariantCulture)
         End Function
 
-        ' Value written for a property: text for strings (never NULL), the value otherwise.
+        ' Value written for a property: text for strings (never NULL), Date.MinValue as the empty
+        ' date (as it is read back), the value otherwise.
         Private Function f_obj_valor(p_pro As PropertyInfo) As Object
             Dim v_obj As Object = p_pro.GetValue(Me, Nothing)
             If v_obj Is Nothing AndAlso p_pro.PropertyType Is GetType(String) Then Return ""
+            If TypeOf v_obj Is Date AndAlso CDate(v_obj) = Date.MinValue Then Return s_dat_fechaVacia
             Return v_obj
         End Function
 

@@ -1,6 +1,6 @@
 Imports capadatos.Acceso_datos
 
-''' <summary>The three SQL Server forms the query path adapts before MariaDB runs them.</summary>
+''' <summary>The SQL Server forms the query path adapts before MariaDB runs them.</summary>
 Public Class AdaptarSqlTest
 
     <Fact>
@@ -23,6 +23,14 @@ Public Class AdaptarSqlTest
         ' The seed administrator profile shows the buttons: without the rewrite 'True' compares as 0.
         Assert.Equal(1L, CLng(Conexion.f_obj_escalar("select count(*) from view_seg_perfil where id=1 and mostrarBotones = 'True'")))
         Assert.Equal(0L, CLng(Conexion.f_obj_escalar("select count(*) from view_seg_perfil where id=1 and mostrarBotones='False'")))
+    End Sub
+
+    <Fact>
+    Public Sub TextosUnidosConMasSeVuelvenConcat()
+        ' The request form's zone filter: zone 1 (code 01) and its sub-zone 2 (code 0101).
+        Dim v_str_sql = "select id from gen_zona where ( [id] =1 or [id] in ( select id from gen_zona where  zona_codigo like '%'+(select top 1 zona_codigo from gen_zona where id=1  ) +'%' )) order by id"
+        Assert.Contains("like concat('%', (select zona_codigo from gen_zona where id=1 LIMIT 1 ), '%')", Conexion.f_str_adaptarSql(v_str_sql))
+        Assert.Equal({1, 2}, Conexion.f_dtt_consultar(v_str_sql).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("id"))).ToArray())
     End Sub
 
 End Class

@@ -36,21 +36,27 @@ Public Class Site
         AddHandler Page.Error, AddressOf Page_Error
     End Sub
 
-    ''' <summary>On the first load: the role's permissions, the record named by ?id= or a new one, and the grid.</summary>
-    Private Sub Page_LoadComplete(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>
+    ''' On the first load, before the form's own load: the role's permissions and, for a new
+    ''' record, the first state, so the form's first-load setup (defaults, preselections, a
+    ''' parent document's data) comes after it and stays.
+    ''' </summary>
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         If IsPostBack Then Return
         Dim v_seg As New Seguridad
         v_seg.s_setPermisos(web.f_str_rolActual())
         frm.a_bln_puedeCrear = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "crear")
         frm.a_bln_puedeEditar = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "editar")
-        If Val(Request.QueryString("id")) > 0 Then
-            s_enlazar(CInt(Val(Request.QueryString("id"))))
-        Else
-            ' A new record: the form's own first-load setup (defaults, preselections) stays.
+        If Val(Request.QueryString("id")) <= 0 Then
             frm.a_enu_estadoFormulario = If(frm.a_bln_puedeCrear, enu_estadoFormulario.nuevo, enu_estadoFormulario.visualizacion)
-            ' ?id=0 asks a document form for its draft (s_enlazar(0) restores it).
-            If Request.QueryString("id") = "0" Then s_enlazar(0)
         End If
+    End Sub
+
+    ''' <summary>On the first load, after the form's: the record named by ?id= and the grid.</summary>
+    Private Sub Page_LoadComplete(ByVal sender As Object, ByVal e As EventArgs)
+        If IsPostBack Then Return
+        ' ?id=0 asks a document form for its draft (s_enlazar(0) restores it).
+        If Val(Request.QueryString("id")) > 0 OrElse Request.QueryString("id") = "0" Then s_enlazar(CInt(Val(Request.QueryString("id"))))
         s_llenarGrilla("1=1")
     End Sub
 
@@ -79,8 +85,10 @@ Public Class Site
     Protected Sub btn_duplicar_Click(ByVal sender As Object, ByVal e As EventArgs)
         If frm.a_int_idRegistroSeleccionado <= 0 OrElse Not frm.a_bln_puedeCrear Then Return
         frm.a_int_idRegistroDuplicar = frm.a_int_idRegistroSeleccionado
-        frm.a_int_idRegistroSeleccionado = 0
+        ' The state is set while the form still holds the source record, so its duplicate branch
+        ' keeps the source's values; the id then goes to 0 so that saving inserts.
         frm.a_enu_estadoFormulario = enu_estadoFormulario.duplicar
+        frm.a_int_idRegistroSeleccionado = 0
     End Sub
 
     Private Sub grd_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -98,6 +106,9 @@ Public Class Site
 
     Private Sub s_llenarGrilla(ByVal p_str_filtro As String)
         Dim v_str_sql As String = "select * from " & frm.Attributes("vista") & " where (" & p_str_filtro & ")"
+        ' A page whose form works in modes (?f=) names each mode's rows: filtro_f="...".
+        Dim v_str_modo As String = frm.Attributes("filtro_" & Request.QueryString("f"))
+        If Not String.IsNullOrEmpty(v_str_modo) Then v_str_sql &= " and (" & v_str_modo & ")"
         Dim v_str_empresa As String = web.f_str_empresaActual(frm.Attributes("tabla"))
         If v_str_empresa <> "" Then v_str_sql &= " and eid=@p0"
         grd.DataSource = capadatos.Acceso_datos.Conexion.f_dtt_consultar(v_str_sql & " order by id", v_str_empresa)

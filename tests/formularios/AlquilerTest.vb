@@ -41,6 +41,7 @@ Public Class AlquilerTest
         Dim id = CInt(Conexion.f_obj_escalar("select id from doc_documento where id_tipoDocumento=9 and documento_codigo=@p0", "A" & clave))
         Assert.Equal(ot, CInt(Conexion.f_obj_escalar("select id_documento from doc_documento where id=@p0", id)))
         Assert.Equal(2, CInt(Conexion.f_obj_escalar("select id_tercero_cliente from doc_documento where id=@p0", id)))
+        Assert.Equal(Date.Today.AddDays(-1), CDate(Conexion.f_obj_escalar("select fecha_fh from doc_documento where id=@p0", id)))
         Assert.Equal(ot, CInt(Conexion.f_obj_escalar("select `id_documento.ot` from `doc_documento.alquiler` where id=@p0", id)))
         Assert.Equal(id, CInt(Conexion.f_obj_escalar("select `id_documento.alquiler` from equ_detalleAlquiler where active=1 and id_equipo=@p0", equipo)))
 

@@ -43,15 +43,19 @@ Public Class EntradaTest
 
         s.ElegirFila(0)
         Assert.Equal(asunto, s.Valor("txt_asunto"))
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_solicitante", "Otro solicitante " & clave}}, "imbGuardar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_solicitante", "Otro solicitante " & clave}, {"bus_moneda$drpListado", "2"}}, "imbGuardar")
         Assert.Equal("Otro solicitante " & clave, Conexion.f_obj_escalar("select solicitante from `doc_documento.entrada` where id=@p0", id).ToString())
 
         s.Enviar(Nothing, "btn_duplicar")
         s.Enviar(Nothing, "imbGuardar")
         Assert.Equal(2, Contar(asunto))
-        ' The copy takes its own number and the source's contact, once.
+        ' The copy takes its own number and keeps the source's subtype, currency, requester and contact (once).
         Dim copia = CInt(Conexion.f_obj_escalar("select max(id) from `doc_documento.entrada` where asunto=@p0", asunto))
-        Assert.NotEqual(CInt(doc("documento_numero")), CInt(Conexion.f_obj_escalar("select documento_numero from doc_documento where id=@p0", copia)))
+        Dim dup = Conexion.f_dtt_consultar("select d.documento_numero, d.id_subtipoDocumento, d.id_moneda, e.solicitante from doc_documento d join `doc_documento.entrada` e on e.id=d.id where d.id=@p0", copia).Rows(0)
+        Assert.NotEqual(CInt(doc("documento_numero")), CInt(dup("documento_numero")))
+        Assert.Equal(CInt(doc("id_subtipoDocumento")), CInt(dup("id_subtipoDocumento")))
+        Assert.Equal(2, CInt(dup("id_moneda")))
+        Assert.Equal("Otro solicitante " & clave, dup("solicitante").ToString())
         Assert.Equal(1, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento_contacto where active=1 and id_documento=@p0 and id_contacto=1", copia)))
 
         ' Saving with the date empty shows the message and saves nothing.

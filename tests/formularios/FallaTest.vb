@@ -12,6 +12,10 @@ Public Class FallaTest
         Return Regex.Match(p_html, "<select[^>]*bus_fallaPadre.*?</select>", RegexOptions.Singleline).Value
     End Function
 
+    Private Shared Function Grilla(ByVal s As Sitio) As String
+        Return Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
+    End Function
+
     <Fact>
     Public Sub CreaBajoPadreValidoBuscaAbreDuplicaYValida()
         Dim s As New Sitio()
@@ -26,9 +30,8 @@ Public Class FallaTest
         ' Search by name, open the row: the failure cannot go under its own child; a change saves.
         s.Enviar(Nothing, "btn_buscar")
         s.Enviar(New Dictionary(Of String, String) From {{"txt_falla", falla}}, "imbGuardar")
-        Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
-        Assert.Contains(falla, grilla)
-        Assert.DoesNotContain(hija, grilla)
+        Assert.Contains(falla, Grilla(s))
+        Assert.DoesNotContain(hija, Grilla(s))
         s.ElegirFila(0)
         Assert.Equal(falla, s.Valor("txt_falla"))
         Assert.DoesNotContain("value=""" & Id(falla) & """", Padres(s.Html))
@@ -46,6 +49,13 @@ Public Class FallaTest
         Assert.DoesNotContain(falla, Padres(s.Html))
         s.Enviar(New Dictionary(Of String, String) From {{"txt_falla", causa}}, "imbGuardar")
         Assert.Equal(2, CInt(Conexion.f_obj_escalar("select id_tipoFalla from equ_falla where falla=@p0", causa)))
+        ' Each mode's grid lists and searches only its kind.
+        Assert.Contains(causa, Grilla(s))
+        Assert.DoesNotContain(falla, Grilla(s))
+        s.Enviar(Nothing, "btn_buscar")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_falla", sufijo}}, "imbGuardar")
+        Assert.Contains(causa, Grilla(s))
+        Assert.DoesNotContain(falla, Grilla(s))
 
         ' Saving with the name empty shows the required-field message and saves nothing.
         s.Enviar(Nothing, "btn_nuevo")

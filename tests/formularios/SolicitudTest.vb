@@ -43,17 +43,21 @@ Public Class SolicitudTest
         Assert.Contains(motivo, grilla)
         Assert.DoesNotContain("Revisión de compresor", grilla)
 
-        ' Opened from the grid, changed and saved.
+        ' Opened from the grid (dated two days ago), changed and saved.
+        Conexion.f_int_ejecutar("update doc_documento set fecha_fh=@p0 where id=@p1", Date.Today.AddDays(-2).AddHours(9), id)
         s.ElegirFila(Regex.Matches(grilla, "Select\$").Count - 1)
         Assert.Equal(CStr(numero), s.Valor("txt_documento_numero"))
         s.Enviar(New Dictionary(Of String, String) From {{"txt_telefono", "3001234567"}}, "imbGuardar")
         Assert.Equal("3001234567", Conexion.f_obj_escalar("select telefono from `doc_documento.solicitud` where id=@p0", id).ToString())
 
-        ' The copy is a new request with its own number.
+        ' The copy is a new request with its own number, the source's date and a deadline of that date plus the priority's hours.
         s.Enviar(Nothing, "btn_duplicar")
         s.Enviar(Nothing, "imbGuardar")
         Assert.Equal(2, Contar(motivo))
-        Assert.NotEqual(numero, CInt(Conexion.f_obj_escalar("select documento_numero from doc_documento where id=(select max(id) from `doc_documento.solicitud` where motivoServicio=@p0)", motivo)))
+        Dim dup = Conexion.f_dtt_consultar("select documento_numero, fecha_fh, fechaLimite_fh from doc_documento where id=(select max(id) from `doc_documento.solicitud` where motivoServicio=@p0)", motivo).Rows(0)
+        Assert.NotEqual(numero, CInt(dup("documento_numero")))
+        Assert.Equal(Date.Today.AddDays(-2).AddHours(9), CDate(dup("fecha_fh")))
+        Assert.Equal(CDate(dup("fecha_fh")).AddHours(CInt(alta("tiempoRespuesta"))), CDate(dup("fechaLimite_fh")))
 
         ' A new request (not from a document) without a client shows the message and saves nothing.
         s.Abrir("/forms/doc/doc_documento_solicitud.aspx")

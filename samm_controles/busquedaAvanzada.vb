@@ -339,6 +339,10 @@ Namespace samm_controles
             If Not f_bol_enlazado() OrElse f_str_vs("firma") <> f_str_firma() Then s_enlazar()
             Dim v_lsc As ListControl = p_lsc_listado
             v_lsc.AutoPostBack = a_bol_postBack
+            ' Mono renders a disabled list without the attribute: a locked list is rendered
+            ' disabled, so the browser neither changes nor posts it and the stored value stays.
+            If a_bol_deshabilitar Then v_lsc.Attributes("disabled") = "disabled" Else v_lsc.Attributes.Remove("disabled")
+            p_rfv_listado.ErrorMessage = controlCompuesto.f_str_etiqueta(Me)
             controlCompuesto.s_ponerBocadillo(v_lsc, textoBocadillo)
             Dim v_lbl As Label = TryCast(FindControl("lbl_texto"), Label)
             If v_lbl IsNot Nothing Then

@@ -53,6 +53,12 @@ Namespace samm_controles
             End Set
         End Property
 
+        ''' <summary>Clears the choice (the ids kept before binding too), as the single lookup does.</summary>
+        Public Overrides Sub s_limpiar()
+            MyBase.s_limpiar()
+            ValorSeleccionado = ""
+        End Sub
+
         Protected Overrides Function f_lst_seleccion() As List(Of String)
             If f_bol_enlazado() Then Return MyBase.f_lst_seleccion()
             Dim v_str As String = f_str_vs("valores")

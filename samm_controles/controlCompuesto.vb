@@ -37,6 +37,19 @@ Namespace samm_controles
             End Set
         End Property
 
+        ''' <summary>
+        ''' The text of the label the form shows for a field (the nearest visible label before it),
+        ''' which names the field in the required-fields list; "" when there is none.
+        ''' </summary>
+        Friend Shared Function f_str_etiqueta(ByVal p_ctl As Control) As String
+            Dim v_col As ControlCollection = p_ctl.Parent.Controls
+            For i As Integer = v_col.IndexOf(p_ctl) - 1 To 0 Step -1
+                Dim v_lbl As Label = TryCast(v_col(i), Label)
+                If v_lbl IsNot Nothing AndAlso v_lbl.Visible Then Return v_lbl.Text
+            Next
+            Return ""
+        End Function
+
         ''' <summary>Sets the balloon with this text on a box's click and focus, or takes it off when the text is "".</summary>
         Friend Shared Sub s_ponerBocadillo(ByVal p_wct As WebControl, ByVal p_str_texto As String)
             If p_str_texto <> "" Then

@@ -131,20 +131,22 @@ Namespace samm_controles
             End Set
         End Property
 
+        ''' <summary>Locks the boxes: rendered disabled, the browser neither changes nor posts them and the stored value stays.</summary>
         Public Property a_bol_deshabilitar As Boolean
             Get
-                Return p_txt_fecha.ReadOnly
+                Return Not p_txt_fecha.Enabled
             End Get
             Set(ByVal value As Boolean)
                 If f_bol_pendiente(Sub() a_bol_deshabilitar = value) Then Return
-                p_txt_fecha.ReadOnly = value
-                p_txt_hora.ReadOnly = value
+                p_txt_fecha.Enabled = Not value
+                p_txt_hora.Enabled = Not value
             End Set
         End Property
 
         Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
             MyBase.OnPreRender(e)
             p_txt_hora.Visible = mostrarHora
+            p_rfv_fecha.ErrorMessage = f_str_etiqueta(Me)
             For Each v_txt As TextBox In {p_txt_fecha, p_txt_hora}
                 s_ponerBocadillo(v_txt, TextoBocadillo)
             Next

@@ -9,13 +9,13 @@ function s_mostrarBocadillo(e, texto) {
 }
 function ocultar(id) { var o = document.getElementById(id); if (o) o.style.display = 'none'; }
 function ocultar_bocadillo() { ocultar('tbl_bocadillo'); }
-// Lets a number box take only digits and, unless p_entero, the decimal separator (p_sep, or both ',' and '.').
+// Lets a number box take only digits and, unless p_entero, the decimal separator (p_sep, else ',').
 function pulsaNumero(e, id, p_entero, p_negativo, p_sep) {
   e = e || window.event;
   var k = e.which || e.keyCode;
   if (k < 32) return true;
   var c = String.fromCharCode(k);
-  var ok = (c >= '0' && c <= '9') || (!p_entero && (p_sep ? p_sep.indexOf(c) >= 0 : (c == ',' || c == '.'))) || (p_negativo && c == '-');
+  var ok = (c >= '0' && c <= '9') || (!p_entero && (p_sep || ',').indexOf(c) >= 0) || (p_negativo && c == '-');
   if (!ok && e.preventDefault) e.preventDefault();
   return ok;
 }

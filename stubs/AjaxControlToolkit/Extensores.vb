@@ -1,6 +1,7 @@
 ' Stand-in for the AjaxControlToolkit, which no package registry here serves.
 ' Plain server controls with only the members the markup and the forms use; they render
-' nothing and carry no client behaviour (the target controls work as ordinary controls).
+' nothing of their own. The FilteredTextBoxExtender filters its box's keys in the browser;
+' the ToggleButtonExtender has no client behaviour (the check box works as an ordinary one).
 Imports System.ComponentModel
 Imports System.Web.UI
 
@@ -82,9 +83,24 @@ Namespace AjaxControlToolkit
         End Property
     End Class
 
-    ''' <summary>Limits the keys a text box takes (stand-in: the text box takes any key).</summary>
+    ''' <summary>Limits the keys a text box takes: digits (Numbers), plus ValidChars (Custom).</summary>
     Public Class FilteredTextBoxExtender
         Inherits ExtensorBase
+
+        ' A listener of its own, so the box's onkeypress attribute (the forms', the help balloon's) stays.
+        Private Const c_str_script As String = "(function(t,v){{if(t)t.addEventListener('keypress',function(e){{" &
+            "if(e.key.length==1&&!e.ctrlKey&&!e.metaKey&&!e.altKey&&v.indexOf(e.key)<0)e.preventDefault();}});}})(document.getElementById('{0}'),'{1}');"
+
+        Protected Overrides Sub OnPreRender(e As EventArgs)
+            MyBase.OnPreRender(e)
+            Dim v_ctl As Control = NamingContainer.FindControl(TargetControlID)
+            If v_ctl Is Nothing OrElse Not v_ctl.Visible Then Return
+            Dim v_str_validos As String = ""
+            If (FilterType And FilterTypes.Numbers) <> 0 Then v_str_validos &= "0123456789"
+            If (FilterType And FilterTypes.Custom) <> 0 Then v_str_validos &= ValidChars
+            ScriptManager.RegisterStartupScript(Me, GetType(FilteredTextBoxExtender), ClientID,
+                String.Format(c_str_script, v_ctl.ClientID, System.Web.HttpUtility.JavaScriptStringEncode(v_str_validos)), True)
+        End Sub
 
         <DefaultValue(FilterTypes.Custom)>
         Public Property FilterType As FilterTypes

@@ -71,10 +71,13 @@ Public Class AlquilerTest
         Assert.Contains("A" & clave, grilla)
         Assert.DoesNotContain("B" & clave, grilla)
 
+        ' Opened, its subtype is locked: rendered disabled, so saving keeps it.
         s.ElegirFila(0)
         Assert.Equal("A" & clave, s.Valor("txt_alquiler_codigo"))
+        Assert.Matches("<select[^>]*bus_subtipoDocumento\$drpListado""[^>]*disabled=""disabled""", s.Html)
         s.Enviar(New Dictionary(Of String, String) From {{"txt_alquiler", "Cambiado " & clave}}, "imbGuardar")
         Assert.Equal("Cambiado " & clave, Conexion.f_obj_escalar("select `documento.alquiler` from `doc_documento.alquiler` where id=@p0", id).ToString())
+        Assert.Equal(9, CInt(Conexion.f_obj_escalar("select id_subtipoDocumento from doc_documento where id=@p0", id)))
 
 
         ' Saving with the client empty shows the message and saves nothing.

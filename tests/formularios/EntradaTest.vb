@@ -58,12 +58,24 @@ Public Class EntradaTest
         Assert.Equal("Otro solicitante " & clave, dup("solicitante").ToString())
         Assert.Equal(1, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento_contacto where active=1 and id_documento=@p0 and id_contacto=1", copia)))
 
-        ' Saving with the date empty shows the message and saves nothing.
+        ' Opened without a source, a document with a contact, then Nuevo: the new document gets no contact, and an empty search is not limited by one.
+        s.Abrir("/forms/doc/doc_documento_entrada.aspx?id=" & id)
+        s.Enviar(Nothing, "btn_nuevo")
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_asunto", "Entrada C " & clave}, {"bus_subtipoDocumento$drpListado", CStr(doc("id_subtipoDocumento"))},
+            {"fec_fechaSugerida_fh$txt_fecha", Date.Today.AddDays(1).ToString("dd/MM/yyyy")}, {"bus_prioridadDocumento$drpListado", Conexion.f_obj_escalar("select min(id) from doc_prioridadDocumento where id_tipoDocumento=5").ToString()}}, "imbGuardar")
+        Assert.Equal(0, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento_contacto where id_documento=(select id from `doc_documento.entrada` where asunto=@p0)", "Entrada C " & clave)))
+        s.Enviar(Nothing, "btn_buscar")
+        s.Enviar(Nothing, "imbGuardar")
+        Assert.Contains("Entrada C " & clave, Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value)
+
+        ' Saving with the date empty shows the message naming the date's label and saves nothing.
         s.Enviar(Nothing, "btn_nuevo")
         Dim antes = CInt(Conexion.f_obj_escalar("select count(*) from doc_documento"))
         s.Enviar(New Dictionary(Of String, String) From {{"txt_asunto", "Entrada vacia " & clave}, {"fec_fecha_fh$txt_fecha", ""}}, "imbGuardar")
         Assert.Equal(antes, CInt(Conexion.f_obj_escalar("select count(*) from doc_documento")))
         Assert.Contains(Resources.res_mensajes.camposObligatorios, s.Html)
+        Dim etiqueta = Regex.Match(s.Html, "lbl_fecha_fh""[^>]*>([^<]+)<").Groups(1).Value
+        Assert.Contains("<li>" & etiqueta & "</li>", Regex.Match(s.Html, "<div[^>]*vlsFormulario.*?</div>", RegexOptions.Singleline).Value)
     End Sub
 
 End Class

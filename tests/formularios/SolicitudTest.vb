@@ -59,11 +59,12 @@ Public Class SolicitudTest
         Assert.Equal(Date.Today.AddDays(-2).AddHours(9), CDate(dup("fecha_fh")))
         Assert.Equal(CDate(dup("fecha_fh")).AddHours(CInt(alta("tiempoRespuesta"))), CDate(dup("fechaLimite_fh")))
 
-        ' A new request (not from a document) without a client shows the message and saves nothing.
+        ' A new request (not from a document) without a client shows the message naming the client and saves nothing.
         s.Abrir("/forms/doc/doc_documento_solicitud.aspx")
         s.Enviar(New Dictionary(Of String, String) From {{"txt_notas$txt_texto", motivo}, {"fec_fechasugerida_ff$txt_fecha", Date.Today.ToString("dd/MM/yyyy")}}, "imbGuardar")
         Assert.Equal(2, Contar(motivo))
         Assert.Contains(Resources.res_mensajes.camposObligatorios, s.Html)
+        Assert.Contains("<li>" & Resources.res_metadata.doc_documento_id_tercero_cliente & "</li>", Regex.Match(s.Html, "<div[^>]*vlsFormulario.*?</div>", RegexOptions.Singleline).Value)
     End Sub
 
     <Fact>

@@ -35,19 +35,20 @@ Public Class Sitio
         Throw New Exception("No field " & p_id & " in " & Url)
     End Function
 
-    ''' <summary>The values a browser would post: hidden and text inputs, checked boxes, selected options.</summary>
+    ''' <summary>The values a browser would post: hidden and text inputs, checked boxes, selected options; none of a disabled field.</summary>
     Private Function Campos() As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)
         For Each m As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
             Dim tag = m.Value
             Dim n = Atributo(tag, "name"), t = Atributo(tag, "type").ToLower()
-            If n = "" OrElse t = "submit" OrElse t = "image" OrElse t = "button" Then Continue For
+            If n = "" OrElse t = "submit" OrElse t = "image" OrElse t = "button" OrElse Regex.IsMatch(tag, "\bdisabled\b") Then Continue For
             If (t = "checkbox" OrElse t = "radio") AndAlso Not Regex.IsMatch(tag, "\bchecked\b") Then Continue For
             d(n) = If(t = "checkbox" AndAlso Atributo(tag, "value") = "", "on", Atributo(tag, "value"))
         Next
         For Each m As Match In Regex.Matches(Html, "<select\b[^>]*>.*?</select>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             Dim tag = Regex.Match(m.Value, "<select\b[^>]*>").Value
             Dim n = Atributo(tag, "name")
+            If Regex.IsMatch(tag, "\bdisabled\b") Then Continue For
             Dim sel = Regex.Matches(m.Value, "<option\b[^>]*selected[^>]*>", RegexOptions.IgnoreCase).Cast(Of Match)().Select(Function(o) Atributo(o.Value, "value")).ToList()
             ' A single list with nothing marked posts its first option; a multiple one posts what is marked.
             If sel.Count = 0 AndAlso Not Regex.IsMatch(tag, "\bmultiple\b") Then

@@ -131,15 +131,14 @@ Namespace samm_controles
             End Set
         End Property
 
-        ''' <summary>Locks the boxes: rendered disabled, the browser neither changes nor posts them and the stored value stays.</summary>
         Public Property a_bol_deshabilitar As Boolean
             Get
-                Return Not p_txt_fecha.Enabled
+                Return p_txt_fecha.ReadOnly
             End Get
             Set(ByVal value As Boolean)
                 If f_bol_pendiente(Sub() a_bol_deshabilitar = value) Then Return
-                p_txt_fecha.Enabled = Not value
-                p_txt_hora.Enabled = Not value
+                p_txt_fecha.ReadOnly = value
+                p_txt_hora.ReadOnly = value
             End Set
         End Property
 

@@ -36,27 +36,26 @@ Public Class Site
         AddHandler Page.Error, AddressOf Page_Error
     End Sub
 
-    ''' <summary>
-    ''' On the first load, before the form's own load: the role's permissions and, for a new
-    ''' record, the first state, so the form's first-load setup (defaults, preselections, a
-    ''' parent document's data) comes after it and stays.
-    ''' </summary>
+    ''' <summary>On the first load, before the form's own load: the role's permissions.</summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         If IsPostBack Then Return
         Dim v_seg As New Seguridad
         v_seg.s_setPermisos(web.f_str_rolActual())
         frm.a_bln_puedeCrear = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "crear")
         frm.a_bln_puedeEditar = v_seg.f_bln_tienePermiso(frm.Attributes("tabla"), "editar")
-        If Val(Request.QueryString("id")) <= 0 Then
-            frm.a_enu_estadoFormulario = If(frm.a_bln_puedeCrear, enu_estadoFormulario.nuevo, enu_estadoFormulario.visualizacion)
-        End If
     End Sub
 
-    ''' <summary>On the first load, after the form's: the record named by ?id= and the grid.</summary>
+    ''' <summary>On the first load, after the form's: the record named by ?id= or a new one, and the grid.</summary>
     Private Sub Page_LoadComplete(ByVal sender As Object, ByVal e As EventArgs)
         If IsPostBack Then Return
-        ' ?id=0 asks a document form for its draft (s_enlazar(0) restores it).
-        If Val(Request.QueryString("id")) > 0 OrElse Request.QueryString("id") = "0" Then s_enlazar(CInt(Val(Request.QueryString("id"))))
+        If Val(Request.QueryString("id")) > 0 Then
+            s_enlazar(CInt(Val(Request.QueryString("id"))))
+        Else
+            ' A new record's first state (the configured date, the subtype from ?st=) comes after the form's first load.
+            frm.a_enu_estadoFormulario = If(frm.a_bln_puedeCrear, enu_estadoFormulario.nuevo, enu_estadoFormulario.visualizacion)
+            ' ?id=0 asks a document form for its draft (s_enlazar(0) restores it).
+            If Request.QueryString("id") = "0" Then s_enlazar(0)
+        End If
         s_llenarGrilla("1=1")
     End Sub
 

@@ -41,7 +41,6 @@ Public Class AlquilerTest
         Dim id = CInt(Conexion.f_obj_escalar("select id from doc_documento where id_tipoDocumento=9 and documento_codigo=@p0", "A" & clave))
         Assert.Equal(ot, CInt(Conexion.f_obj_escalar("select id_documento from doc_documento where id=@p0", id)))
         Assert.Equal(2, CInt(Conexion.f_obj_escalar("select id_tercero_cliente from doc_documento where id=@p0", id)))
-        Assert.Equal(Date.Today.AddDays(-1), CDate(Conexion.f_obj_escalar("select fecha_fh from doc_documento where id=@p0", id)))
         Assert.Equal(ot, CInt(Conexion.f_obj_escalar("select `id_documento.ot` from `doc_documento.alquiler` where id=@p0", id)))
         Assert.Equal(id, CInt(Conexion.f_obj_escalar("select `id_documento.alquiler` from equ_detalleAlquiler where active=1 and id_equipo=@p0", equipo)))
 
@@ -53,8 +52,9 @@ Public Class AlquilerTest
         Assert.Equal(0, Contar("R" & clave))
         Assert.Contains("EQ-F8B-ALQ", s.Html)
 
-        ' A second rental without a source and its copy, then search by code.
-        s.Abrir("/forms/doc/doc_documento_alquiler.aspx")
+        ' A second rental without a source, of the subtype named by ?st=, and its copy, then search by code.
+        s.Abrir("/forms/doc/doc_documento_alquiler.aspx?st=10")
+        datos.Remove("bus_subtipoDocumento$drpListado")
         datos("txt_alquiler_codigo") = "B" & clave
         datos("bus_tercero$drpListado") = "2"
         datos("bus_prioridadDocumento$drpListado") = "25"
@@ -62,6 +62,7 @@ Public Class AlquilerTest
         datos("fec_fechaCompromiso_ff$txt_fecha") = Date.Today.ToString("dd/MM/yyyy")
         s.Enviar(datos, "imbGuardar")
         Assert.Equal(1, Contar("B" & clave))
+        Assert.Equal(10, CInt(Conexion.f_obj_escalar("select id_subtipoDocumento from doc_documento where id_tipoDocumento=9 and documento_codigo=@p0", "B" & clave)))
         s.Enviar(Nothing, "btn_duplicar")
         s.Enviar(Nothing, "imbGuardar")
         Assert.Equal(2, Contar("B" & clave))

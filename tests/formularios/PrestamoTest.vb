@@ -51,10 +51,10 @@ Public Class PrestamoTest
         s.Enviar(Nothing, "imbGuardar")
         Assert.Equal(2, Contar(prestamo))
 
-        ' Status 2 (delivered) locks the loan date and the technician: rendered disabled, kept on a save. Status 3 (closed) is read-only.
+        ' Status 2 (delivered) locks the loan date (read-only) and the technician (disabled): both kept on a save. Status 3 (closed) is read-only.
         Conexion.f_int_ejecutar("update equ_prestamo set id_estadoPrestamo=2 where id=@p0", id)
         s.Abrir("/forms/equ/equ_prestamo.aspx?id=" & id)
-        Assert.Matches("<input[^>]*fec_fechaPrestamo_ff\$txt_fecha""[^>]*disabled=""disabled""", s.Html)
+        Assert.Matches("<input[^>]*readonly=""ReadOnly""[^>]*fec_fechaPrestamo_ff\$txt_fecha", s.Html)
         Assert.Matches("<select[^>]*bus_usuario_entrego\$drpListado""[^>]*disabled=""disabled""", s.Html)
         s.Enviar(New Dictionary(Of String, String) From {{"txt_notas$txt_texto", "Taladro entregado"}}, "imbGuardar")
         Assert.Equal("Taladro entregado", Conexion.f_obj_escalar("select notas from equ_prestamo where id=@p0", id).ToString())

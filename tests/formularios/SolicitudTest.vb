@@ -59,10 +59,22 @@ Public Class SolicitudTest
         Assert.Equal(Date.Today.AddDays(-2).AddHours(9), CDate(dup("fecha_fh")))
         Assert.Equal(CDate(dup("fecha_fh")).AddHours(CInt(alta("tiempoRespuesta"))), CDate(dup("fechaLimite_fh")))
 
+        ' A new request with the priority Alta: the page's script writes the date plus 4 h into the locked
+        ' deadline box, which is read-only (not disabled), so the browser posts it and it is saved.
+        s.Abrir("/forms/doc/doc_documento_solicitud.aspx")
+        Dim caja = Regex.Match(s.Html, "<input\b[^>]*name=""[^""]*fec_fechaLimite_fh\$txt_fecha""[^>]*>").Value
+        Assert.Contains("readonly", caja)
+        Assert.DoesNotContain("disabled", caja)
+        Dim limite = Date.ParseExact(s.Valor("fec_fecha_fh$txt_fecha") & " " & s.Valor("fec_fecha_fh$txt_hora"), "dd/MM/yyyy HH:mm", Globalization.CultureInfo.InvariantCulture).AddHours(CInt(alta("tiempoRespuesta")))
+        s.Enviar(New Dictionary(Of String, String) From {{"bus_tercero_cliente$drpListado", "2"}, {"bus_prioridadDocumento$drpListado", CStr(alta("id"))}, {"txt_notas$txt_texto", motivo},
+            {"fec_fechasugerida_ff$txt_fecha", Date.Today.ToString("dd/MM/yyyy")}, {"fec_fechaLimite_fh$txt_fecha", limite.ToString("dd/MM/yyyy")}, {"fec_fechaLimite_fh$txt_hora", limite.ToString("HH:mm")}}, "imbGuardar")
+        Assert.Equal(3, Contar(motivo))
+        Assert.Equal(limite, CDate(Conexion.f_obj_escalar("select fechaLimite_fh from doc_documento where id=(select max(id) from `doc_documento.solicitud` where motivoServicio=@p0)", motivo)))
+
         ' A new request (not from a document) without a client shows the message naming the client and saves nothing.
         s.Abrir("/forms/doc/doc_documento_solicitud.aspx")
         s.Enviar(New Dictionary(Of String, String) From {{"txt_notas$txt_texto", motivo}, {"fec_fechasugerida_ff$txt_fecha", Date.Today.ToString("dd/MM/yyyy")}}, "imbGuardar")
-        Assert.Equal(2, Contar(motivo))
+        Assert.Equal(3, Contar(motivo))
         Assert.Contains(Resources.res_mensajes.camposObligatorios, s.Html)
         Assert.Contains("<li>" & Resources.res_metadata.doc_documento_id_tercero_cliente & "</li>", Regex.Match(s.Html, "<div[^>]*vlsFormulario.*?</div>", RegexOptions.Singleline).Value)
     End Sub
@@ -79,6 +91,11 @@ Public Class SolicitudTest
         ' ?id=0 reopens the draft.
         s.Abrir("/forms/doc/doc_documento_solicitud.aspx?id=0")
         Assert.Contains(motivo, s.Html)
+        ' The draft file is not served over HTTP.
+        Dim usuario = Conexion.f_obj_escalar("select id from seg_usuario where usuario='admin'")
+        Using v_cli As New Net.Http.HttpClient()
+            Assert.Equal(Net.HttpStatusCode.Forbidden, v_cli.GetAsync(Sitio.Base & "/archivos/temp/doc_documento_solicitud_" & usuario.ToString() & ".dat").Result.StatusCode)
+        End Using
     End Sub
 
 End Class

@@ -11,7 +11,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
     ''' <summary>
     ''' Builds the branch lookup filter. Users who are not clients get "1 = 1", which matches every
     ''' row. For a client user it tries the branches tied to the user's own contact first, then the
-    ''' branches of any contact of the user's third party. More than one branch restricts to that
+    ''' branches of any contact of the user's third party. Any branch found restricts to that
     ''' list, e.g. branches 4 and 7 give "id_sucursal in (4,7)".
     ''' </summary>
     Private Function f_str_filtroSucursal(ByVal p_str_columna As String) As String
@@ -24,7 +24,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
             If (dtt_TerceroContactosi.Rows.Count <= 0) Then
                 dtt_TerceroContactosi = ter_contacto_sucursal.f_dttter_contacto_sucursales(" ter_contacto_id_tercero in (select id_tercero from ter_contacto where id_usuario =  " & web.f_int_usuarioActual() & " ) and active = 1  ", "id_sucursal", "distinct id_sucursal", IIf(Aplicacion.f_bol_tablaMultiempresa("ter_sucursal"), web.f_str_empresaActual, ""))
             End If
-            If (dtt_TerceroContactosi.Rows.Count > 1) Then
+            If (dtt_TerceroContactosi.Rows.Count > 0) Then
                 str_filtro = p_str_columna & " in (" & Miscelanea.f_str_campoToComas(dtt_TerceroContactosi, "id_sucursal", ",") & ")"
             Else
                 Dim int_idTercero As Integer = web.f_int_clienteAutenticado

@@ -589,11 +589,12 @@ Partial Public Class controles_seg_doc_documento_entrada
             ' subtype in doc_prioridadSubtipoDocumento.
             Dim dt As DataTable = samm_datos.doc_prioridadSubtipoDocumento.f_dttdoc_prioridadSubtipoDocumentos("id_subtipoDocumento = " & bus_subtipoDocumento.ValorSeleccionado, "", "", web.f_str_empresaActual)
 
-            ' If the subtype has no linked priorities, the previous temporary filter stays in
-            ' place and the list is still rebound with it.
+            ' If the subtype has no linked priorities, the temporary filter is cleared and the
+            ' list is rebound without it.
             If dt.Rows.Count > 0 Then
                 CType(bus_prioridadDocumento, busquedaAvanzada).a_str_filtroTemporal = " id in (" & Miscelanea.f_str_campoToComas(dt, "id_prioridadDocumento", ",") & " )"
-
+            Else
+                CType(bus_prioridadDocumento, busquedaAvanzada).a_str_filtroTemporal = ""
             End If
             bus_prioridadDocumento.s_enlazar()
 

@@ -300,10 +300,10 @@ Public Class controles_seg_equ_falla
                 s_cambiarEstadoControles()
             End If
         Else
-            ' Only f=c and f=f set a message here.
+            ' f=c sets the cause message; any other value sets the failure message.
             If Request.QueryString("f") = "c" Then
                 m_str_error = f_str_textoDesdeArchivoRecurso("res_mensajes", "causaPadreNoValido")
-            ElseIf Request.QueryString("f") = "f" Then
+            Else
                 m_str_error = f_str_textoDesdeArchivoRecurso("res_mensajes", "fallaPadreNoValido")
             End If
 

@@ -427,9 +427,9 @@ Partial Class controles_seg_cat_catalogo_equipo
         If Me.a_int_idRegistroSeleccionado = 0 Then
             str_resultado = obj_catalogo_equipo.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
 
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If str_resultado = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 'Duplicaste registro
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_catalogo.equipo",
+                str_resultado &= samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_catalogo.equipo",
                                                                            Me.a_int_idRegistroDuplicar,
                                                                            obj_catalogo_equipo.a_int_id,
                                                                            web.f_int_usuarioActual(),

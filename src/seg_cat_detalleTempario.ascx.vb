@@ -387,9 +387,9 @@ Public Class controles_seg_cat_detalleTempario
 
             ' Must come after the insert, because the copied intermediate-table rows point from
             ' a_int_idRegistroDuplicar to the new id.
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If str_mensajeError = "" AndAlso Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 'Duplicar todos los registros de la tabla intermedia
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_detalleTempario", a_int_idRegistroDuplicar, cat_detalleTempario.a_int_id, _
+                str_mensajeError &= Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_detalleTempario", a_int_idRegistroDuplicar, cat_detalleTempario.a_int_id, _
                                                         samm_web.web.f_int_usuarioActual(), _
                                                         samm_web.web.f_str_empresaActual("cat_detalleTempario"), samm_web.web.f_str_licencia(True))
             End If
@@ -518,7 +518,8 @@ Public Class controles_seg_cat_detalleTempario
 
     ''' <summary>
     ''' Only onclick and onfocus are cleared. The onblur and onkeypress handlers set by
-    ''' establecerToolTipAyuda stay in place.
+    ''' establecerToolTipAyuda stay in place, except that the decimal boxes get pulsaNumero back
+    ''' when the separator is a comma.
     ''' </summary>
     Private Sub quitarToolTipAyuda()
         txt_detalleTempario.Attributes("onclick") = ""
@@ -539,6 +540,12 @@ Public Class controles_seg_cat_detalleTempario
         txt_orden.Attributes("onfocus") = ""
         txt_cantidadTropicalizada.Attributes("onclick") = ""
         txt_cantidadTropicalizada.Attributes("onfocus") = ""
+        If Me.ftb_cantidadEstandar.ValidChars = "," Then
+            txt_cantidadEstandar.Attributes("onkeypress") = "javascript:pulsaNumero(event,this.id);"
+        End If
+        If Me.ftb_cantidadTropicalizada.ValidChars = "," Then
+            txt_cantidadTropicalizada.Attributes("onkeypress") = "javascript:pulsaNumero(event,this.id);"
+        End If
     End Sub
 
     ''' <summary>

@@ -286,10 +286,10 @@ Partial Public Class controles_seg_lic_parametro
             lo_str_resultado = lo_parametro.f_strInsertar(f_str_licencia(True), f_str_empresaActual(), Nothing)
 
             ' Si la forma se esta duplicando duplicamos las tablas intermedias hijas
-            If (a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
+            If (lo_str_resultado = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
                 ' The new record's id is read from lo_parametro.a_int_id after the insert. The
                 ' intermediate child rows of a_int_idRegistroDuplicar are copied to that id.
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("lic_parametro",
+                lo_str_resultado = Aplicacion.f_str_duplicarRegistroEnIntermedias("lic_parametro",
                                                                 a_int_idRegistroDuplicar,
                                                                 lo_parametro.a_int_id,
                                                                 f_int_usuarioActual(),

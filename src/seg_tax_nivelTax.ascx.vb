@@ -328,7 +328,7 @@ Partial Class controles_seg_tax_nivelTax
         Dim l_dtv_tablas As New DataView(l_dtt_tablas)
         l_dtv_tablas.RowFilter = " tabla ='" & f_str_escaparComillas(l_str_nombreTabla) & "'"
         If l_dtv_tablas.ToTable.Rows.Count <= 0 Then
-            l_str_nombreTabla = l_str_nombreTabla.Substring(4)
+            If l_str_nombreTabla.Length >= 4 Then l_str_nombreTabla = l_str_nombreTabla.Substring(4)
             l_dtv_tablas.RowFilter = " tabla ='" & f_str_escaparComillas(l_str_nombreTabla) & "'"
             If l_dtv_tablas.ToTable.Rows.Count <= 0 Then
                 If Me.txt_tabla.Text.Contains("view_") Then

@@ -57,6 +57,7 @@ Public Class NivelTaxTest
     ''' <summary>The table, its column and the filter are checked against the database before saving.</summary>
     <Theory>
     <InlineData("tabla_que_no_existe", "marca", "1=1", "tax_tabla")>
+    <InlineData("mar", "marca", "1=1", "tax_tabla")>
     <InlineData("cat_marca", "columna_que_no_existe", "1=1", "tax_tablaColumna")>
     <InlineData("view_cat_marca", "marca", "columna_que_no_existe = 1", "tax_tablaFiltro")>
     Public Sub RechazaTablaColumnaOFiltroQueNoExisten(ByVal p_tabla As String, ByVal p_columna As String, ByVal p_filtro As String, ByVal p_mensaje As String)

@@ -130,10 +130,12 @@ Partial Public Class controles_seg_doc_documento_solicitud
             CType(Page, FormularioDocumento).s_setPrefijo(bus_subtipoDocumento, txt_prefijo, False, False)
             If (bus_subtipoDocumento.ValorSeleccionado > 0) Then
                 Dim dtt_prioridadSubtipoDocumentos As DataTable = doc_prioridadSubtipoDocumento.f_dttdoc_prioridadSubtipoDocumentos("id_subtipoDocumento = " & bus_subtipoDocumento.ValorSeleccionado, "", "", web.f_str_empresaActual)
-                ' If the subtype has no linked priorities, the temporary filter is left as it was
-                ' and the list is rebound unchanged.
+                ' If the subtype has no linked priorities, the temporary filter is cleared and the
+                ' list is rebound without it.
                 If dtt_prioridadSubtipoDocumentos.Rows.Count > 0 Then
                     Me.bus_prioridadDocumento.a_str_filtroTemporal = " id in (" & Miscelanea.f_str_campoToComas(dtt_prioridadSubtipoDocumentos, "id_prioridadDocumento", ",") & " )"
+                Else
+                    Me.bus_prioridadDocumento.a_str_filtroTemporal = ""
                 End If
                 bus_prioridadDocumento.s_enlazar()
             End If

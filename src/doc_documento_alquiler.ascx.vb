@@ -322,11 +322,13 @@ Partial Class controles_doc_documento_alquiler
             If bus_subtipoDocumento.ValorSeleccionado > 0 Then
 
                 ' Priorities are limited to those linked to the subtype. With no links, the
-                ' previous restriction stays in place.
+                ' restriction is cleared.
                 dttPrioridad = doc_prioridadSubtipoDocumento.f_dttdoc_prioridadSubtipoDocumentos("id_subtipoDocumento = " & bus_subtipoDocumento.ValorSeleccionado, "", "", f_str_empresaActual)
 
                 If dttPrioridad.Rows.Count > 0 Then
                     bus_prioridadDocumento.a_str_filtroTemporal = " id in (" & Miscelanea.f_str_campoToComas(dttPrioridad, "id_prioridadDocumento", ",") & " )"
+                Else
+                    bus_prioridadDocumento.a_str_filtroTemporal = ""
                 End If
                 bus_prioridadDocumento.s_enlazar()
             End If
@@ -1324,6 +1326,8 @@ Partial Class controles_doc_documento_alquiler
 
 
 
+            Else
+                bus_prioridadDocumento.a_str_filtroTemporal = ""
             End If
 
             bus_prioridadDocumento.s_enlazar()

@@ -271,11 +271,13 @@ Partial Public Class controles_seg_doc_documento_solicitud
             ' Priorities are only narrowed once a subtype is chosen.
             If bus_subtipoDocumento.ValorSeleccionado > 0 Then
                 Dim dtt_fechasFase As DataTable = samm_datos.doc_prioridadSubtipoDocumento.f_dttdoc_prioridadSubtipoDocumentos("id_subtipoDocumento = " & bus_subtipoDocumento.ValorSeleccionado, "", "", web.f_str_empresaActual())
-                ' When the subtype has no linked priorities, no temporary filter is set here.
+                ' When the subtype has no linked priorities, the temporary filter is cleared here.
                 If dtt_fechasFase.Rows.Count > 0 Then
                     ' For example, linked priorities 2 and 5 joined with "," give " id in (2,5 )".
                     bus_prioridadDocumento.a_str_filtroTemporal = " id in (" & miscelanea.f_str_campoToComas(dtt_fechasFase, "id_prioridadDocumento", ",") & " )"
 
+                Else
+                    bus_prioridadDocumento.a_str_filtroTemporal = ""
                 End If
                 Me.bus_prioridadDocumento.s_enlazar()
             End If

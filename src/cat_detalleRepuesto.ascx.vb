@@ -284,7 +284,8 @@ Partial Class controles_seg_cat_detalleRepuesto
 
     ''' <summary>
     ''' Only the handlers that show the tip are cleared. The blur and key press handlers stay, and
-    ''' they only hide it.
+    ''' they only hide it, except that the quantity box gets pulsaNumero back when the separator
+    ''' is a comma.
     ''' </summary>
     Private Sub quitarToolTipAyuda()
         txt_detalleRepuesto.Attributes("onclick") = ""
@@ -295,6 +296,9 @@ Partial Class controles_seg_cat_detalleRepuesto
         bus_catalogo_repuesto_hijo.textoBocadillo = ""
         txt_cantidad.Attributes("onclick") = ""
         txt_cantidad.Attributes("onfocus") = ""
+        If ftb_cantidad.ValidChars = "," Then
+            txt_cantidad.Attributes("onkeypress") = "javascript:pulsaNumero(event,this.id);"
+        End If
     End Sub
 
     ''' <summary>

@@ -353,7 +353,8 @@ Partial Class controles_seg_seg_cargo
 
     ''' <summary>
     ''' Only onclick and onfocus are cleared; the hide handlers and the list mouse handlers stay in
-    ''' place, and they only hide the bubble.
+    ''' place, and they only hide the bubble, except that the rate box gets pulsaNumero back when
+    ''' the separator is a comma.
     ''' </summary>
     Private Sub quitarToolTipAyuda()
         'cargo
@@ -377,6 +378,9 @@ Partial Class controles_seg_seg_cargo
         'valorHora
         txt_valorHora.Attributes("onclick") = ""
         txt_valorHora.Attributes("onfocus") = ""
+        If ftb_valorHora.ValidChars = "," Then
+            txt_valorHora.Attributes("onkeypress") = "javascript:pulsaNumero(event,this.id);"
+        End If
     End Sub
 
     ''' <summary>

@@ -232,7 +232,7 @@ Partial Class controles_seg_seg_cargo
             ' Intermediate-table links are copied only after the insert, because they need the new
             ' id in lob_cargo.a_int_id.
             If a_enu_estadoFormulario = enu_estadoFormulario.duplicar AndAlso lstr_mensaje = "" Then
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("seg_cargo", a_int_idRegistroDuplicar, lob_cargo.a_int_id, web.f_int_usuarioActual, _
+                lstr_mensaje = Aplicacion.f_str_duplicarRegistroEnIntermedias("seg_cargo", a_int_idRegistroDuplicar, lob_cargo.a_int_id, web.f_int_usuarioActual, _
                                                                       web.f_str_empresaActual("seg_cargo"), web.f_str_licencia(True))
             End If
         Else

@@ -194,10 +194,10 @@ Partial Class controles_seg_cat_detalleRepuesto
 
         If a_int_idRegistroSeleccionado = 0 Then 'insertando
             l_str_resultadoOperacion = l_cat_detalleRepuesto.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If l_str_resultadoOperacion = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 ' The new record's id only exists after the insert, so the linked rows of the
                 ' source record can be copied to it only at this point.
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_detalleRepuesto", a_int_idRegistroDuplicar, l_cat_detalleRepuesto.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("cat_detalleRepuesto"), web.f_str_licencia(True))
+                l_str_resultadoOperacion = Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_detalleRepuesto", a_int_idRegistroDuplicar, l_cat_detalleRepuesto.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("cat_detalleRepuesto"), web.f_str_licencia(True))
             End If
         Else 'editando
             l_str_resultadoOperacion = l_cat_detalleRepuesto.f_strActualizar(Nothing)

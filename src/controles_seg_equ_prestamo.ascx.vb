@@ -346,11 +346,11 @@ Partial Class controles_seg_equ_prestamo
             ' Insertar
             str_error = in_equ_prestamo.f_strInsertar(samm_web.web.f_str_licencia(True), samm_web.web.f_str_empresaActual(), Nothing)
 
-            If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
+            If str_error = "" AndAlso Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
                 ' Runs after the insert, so in_equ_prestamo.a_int_id already holds the new id.
                 ' Related intermediate rows are copied from a_int_idRegistroDuplicar to it.
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("equ_prestamo", a_int_idRegistroDuplicar, in_equ_prestamo.a_int_id, samm_web.web.f_int_usuarioActual, samm_web.web.f_str_empresaActual("equ_prestamo"), samm_web.web.f_str_licencia(True))
+                str_error = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("equ_prestamo", a_int_idRegistroDuplicar, in_equ_prestamo.a_int_id, samm_web.web.f_int_usuarioActual, samm_web.web.f_str_empresaActual("equ_prestamo"), samm_web.web.f_str_licencia(True))
 
             End If
 

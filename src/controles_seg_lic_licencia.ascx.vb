@@ -262,8 +262,8 @@ Public Class controles_seg_lic_licencia
             _str_error = _lic_licencia.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
             ' Runs after the insert because it needs the new a_int_id. It copies the related rows
             ' of a_int_idRegistroDuplicar onto the new record.
-            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("lic_licencia", a_int_idRegistroDuplicar, _lic_licencia.a_int_id, web.f_int_usuarioActual(), web.f_str_empresaActual("lic_licencia"),
+            If _str_error = "" AndAlso a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
+                _str_error = Aplicacion.f_str_duplicarRegistroEnIntermedias("lic_licencia", a_int_idRegistroDuplicar, _lic_licencia.a_int_id, web.f_int_usuarioActual(), web.f_str_empresaActual("lic_licencia"),
                 web.f_str_licencia(True))
             End If
         Else

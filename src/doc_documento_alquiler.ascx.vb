@@ -507,9 +507,9 @@ Partial Class controles_doc_documento_alquiler
             strMsj = OBJalquiler.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
             ' Runs after the insert because the copy of intermediate-table rows needs the new
             ' id.
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If strMsj = "" AndAlso Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
 
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("equ_alquiler", Me.a_int_idRegistroDuplicar, OBJalquiler.a_int_id, f_int_usuarioActual(), f_str_empresaActual("equ_alquiler"), f_str_licencia(True))
+                strMsj = Aplicacion.f_str_duplicarRegistroEnIntermedias("equ_alquiler", Me.a_int_idRegistroDuplicar, OBJalquiler.a_int_id, f_int_usuarioActual(), f_str_empresaActual("equ_alquiler"), f_str_licencia(True))
             End If
         Else
             strMsj = OBJalquiler.f_strActualizar(Nothing)

@@ -269,8 +269,8 @@ Partial Class controles_seg_doc_tipoDocumento
         ' a_int_idRegistroDuplicar are copied to the new id that the insert leaves in a_int_id.
         If a_int_idRegistroSeleccionado = 0 Then
             lstr_mensajeError = lobj_tipoDocumento.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual, Nothing)
-            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then ' valida duplicado o nuevo
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_tipoDocumento", a_int_idRegistroDuplicar, lobj_tipoDocumento.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_tipoDocumento"), web.f_str_licencia(True))
+            If lstr_mensajeError = "" AndAlso a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then ' valida duplicado o nuevo
+                lstr_mensajeError = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_tipoDocumento", a_int_idRegistroDuplicar, lobj_tipoDocumento.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_tipoDocumento"), web.f_str_licencia(True))
             End If
         Else
             lstr_mensajeError = lobj_tipoDocumento.f_strActualizar(Nothing)

@@ -496,7 +496,7 @@ Partial Public Class controles_seg_doc_documento_entrada
                         v_str_error = v_doc_registro.f_strInsertar(web.f_str_licencia(True), web.f_str_empresaActual(), Nothing)
                         ' The copy's linked rows need its id, so they are copied after the insert.
                         If v_str_error = "" And a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
-                            Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento.entrada", a_int_idRegistroDuplicar, v_doc_registro.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_documento.entrada"), web.f_str_licencia(True))
+                            v_str_error = Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_documento.entrada", a_int_idRegistroDuplicar, v_doc_registro.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("doc_documento.entrada"), web.f_str_licencia(True))
                         End If
                         '----------------------------------------------------------------------------------------
                     End If

@@ -277,9 +277,9 @@ Public Class controles_seg_equ_falla
             If a_int_idRegistroSeleccionado = 0 Then
                 m_str_error = m_objRegistro.f_strInsertar(f_str_licencia(True), f_str_empresaActual(), Nothing)
                 'Si es duplicar
-                If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+                If m_str_error = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                     'Duplicar las tablas intermedias
-                    samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("equ_falla", a_int_idRegistroDuplicar, m_objRegistro.a_int_id, f_int_usuarioActual, f_str_empresaActual("equ_falla"), f_str_licencia(True))
+                    m_str_error = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("equ_falla", a_int_idRegistroDuplicar, m_objRegistro.a_int_id, f_int_usuarioActual, f_str_empresaActual("equ_falla"), f_str_licencia(True))
                 End If
             Else
                 m_str_error = m_objRegistro.f_strActualizar(Nothing)

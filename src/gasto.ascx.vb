@@ -431,13 +431,13 @@ Partial Class controles_seg_gas_gasto
 
             'si después de crear se define que es un duplicado el registro, la clase intermedia
             'los inserta automaticamente y se agrega la duplización de los documentos
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("gas_gasto", a_int_idRegistroDuplicar, l_gas_gasto.a_int_id, f_int_usuarioActual(), f_str_empresaActual("gas_gasto"), f_str_licencia(True))
+            If l_str_resultado = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+                l_str_resultado = Aplicacion.f_str_duplicarRegistroEnIntermedias("gas_gasto", a_int_idRegistroDuplicar, l_gas_gasto.a_int_id, f_int_usuarioActual(), f_str_empresaActual("gas_gasto"), f_str_licencia(True))
             End If
 
             'numero para tomar el valor de id y ponerlo en numero
             l_gas_gasto.a_int_numero = l_gas_gasto.a_int_id
-            l_str_resultado = l_gas_gasto.f_strActualizar(Nothing)
+            l_str_resultado &= l_gas_gasto.f_strActualizar(Nothing)
         Else
             l_str_resultado = l_gas_gasto.f_strActualizar(Nothing)
         End If

@@ -272,10 +272,10 @@ Public Class controles_seg_rep_reporte
 
             'En el guardado se debe tener en cuenta, ademas del ingreso en la tabla, los posibles ingresos en las tablas intermedias
             'cuando se esta duplicando un registro
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If v_str_mensaje = "" AndAlso Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 ' When duplicating, rows in intermediate tables are copied from
                 ' a_int_idRegistroDuplicar to the newly inserted id.
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("rep_reporte", Me.a_int_idRegistroDuplicar, v_obj_datosReporte.a_int_id, f_int_usuarioActual, f_str_empresaActual("rep_reporte"), f_str_licencia(True))
+                v_str_mensaje = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("rep_reporte", Me.a_int_idRegistroDuplicar, v_obj_datosReporte.a_int_id, f_int_usuarioActual, f_str_empresaActual("rep_reporte"), f_str_licencia(True))
             End If
         Else
             v_str_mensaje = v_obj_datosReporte.f_strActualizar(Nothing)

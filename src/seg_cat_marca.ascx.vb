@@ -144,11 +144,11 @@ Partial Class controles_seg_cat_marca
         ' An id of 0 means a new record and is inserted; any other id is updated.
         If Me.a_int_idRegistroSeleccionado = 0 Then
             mensaje = objRegistro.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If mensaje = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 ' This must run after the insert because it needs the new record's id in
                 ' objRegistro.a_int_id. It copies intermediate rows from the duplicated record
                 ' onto the new one.
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_marca", a_int_idRegistroDuplicar, objRegistro.a_int_id, f_int_usuarioActual, f_str_empresaActual("cat_marca"), f_str_licencia(True))
+                mensaje = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cat_marca", a_int_idRegistroDuplicar, objRegistro.a_int_id, f_int_usuarioActual, f_str_empresaActual("cat_marca"), f_str_licencia(True))
             End If
         Else
             mensaje = objRegistro.f_strActualizar(Nothing)

@@ -390,8 +390,8 @@ Partial Class controles_seg_cnt_contrato
                 str_error = reg.f_strInsertar(f_str_licencia(True), f_str_empresaActual(), Nothing)
                 ' Copies the intermediate-table rows of the source record to the new one. It must
                 ' follow the insert because it needs reg.a_int_id.
-                If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
-                    f_str_duplicarRegistroEnIntermedias("cnt_contrato", a_int_idRegistroDuplicar, reg.a_int_id,
+                If str_error = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+                    str_error = f_str_duplicarRegistroEnIntermedias("cnt_contrato", a_int_idRegistroDuplicar, reg.a_int_id,
                                                         f_int_usuarioActual(), f_str_empresaActual("cnt_contrato"), f_str_licencia(True))
                 End If
             Else

@@ -152,8 +152,8 @@ Partial Class controles_seg_cnt_tipoContrato
 
             ' Copying the intermediate tables must follow the insert, because it needs the id of
             ' the new row as the target.
-            If Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cnt_tipoContrato", Me.a_int_idRegistroDuplicar, l_cnt_tipoContrato.a_int_id, samm_web.web.f_int_usuarioActual(), samm_web.web.f_str_empresaActual("cnt_tipoContrato"), samm_web.web.f_str_licencia(True))
+            If l_str_mensaje = "" AndAlso Me.a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
+                l_str_mensaje = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("cnt_tipoContrato", Me.a_int_idRegistroDuplicar, l_cnt_tipoContrato.a_int_id, samm_web.web.f_int_usuarioActual(), samm_web.web.f_str_empresaActual("cnt_tipoContrato"), samm_web.web.f_str_licencia(True))
             End If
         Else
             l_str_mensaje = l_cnt_tipoContrato.f_strActualizar(Nothing)

@@ -266,9 +266,9 @@ Partial Class controles_seg_doc_formaPago
 
             ' Copying the intermediate rows needs the new id that the insert has just set, so it
             ' must stay after the insert.
-            If a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
+            If l_str_error = "" AndAlso a_enu_estadoFormulario = samm_logica.enu_estadoFormulario.duplicar Then
 
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_formaPago", _
+                l_str_error = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("doc_formaPago", _
                                                                            a_int_idRegistroDuplicar, _
                                                                            l_obj_registro.a_int_id, _
                                                                            web.f_int_usuarioActual, _

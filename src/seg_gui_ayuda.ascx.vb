@@ -158,8 +158,8 @@ Partial Class controles_seg_gui_ayuda
 
             ' This must run after the insert, because it copies the intermediate rows of
             ' a_int_idRegistroDuplicar onto the id the insert just set.
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("gui_ayuda", a_int_idRegistroDuplicar, _ayuda.a_int_id,
+            If _str_resultado = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+                _str_resultado = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("gui_ayuda", a_int_idRegistroDuplicar, _ayuda.a_int_id,
                                                                            samm_web.web.f_int_usuarioActual, samm_web.web.f_str_empresaActual("gui_ayuda"),
                                                                            samm_web.web.f_str_licencia(True))
             End If

@@ -152,8 +152,8 @@ Partial Class controles_seg_ort_departamentoSolicitud
 
             ' This needs a_int_id filled in by f_strInsertar, because the linked rows of
             ' a_int_idRegistroDuplicar are copied to that new id.
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
-                Aplicacion.f_str_duplicarRegistroEnIntermedias( _
+            If l_str_error = "" AndAlso Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+                l_str_error = Aplicacion.f_str_duplicarRegistroEnIntermedias( _
                     "ort_departamentoSolicitud", _
                     Me.a_int_idRegistroDuplicar, _
                     l_ort_departamentoSolicitud.a_int_id, _

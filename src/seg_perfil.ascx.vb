@@ -238,8 +238,8 @@ Partial Public Class controles_seg_seg_perfil
             strError = l_obj_seg_perfil.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
             ' A duplicate is inserted as a new record, and then its intermediate-table rows are
             ' copied from a_int_idRegistroDuplicar to the new id.
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
-                f_str_duplicarRegistroEnIntermedias("seg_perfil", a_int_idRegistroDuplicar, l_obj_seg_perfil.a_int_id, f_int_usuarioActual, f_str_empresaActual("seg_perfil"), f_str_licencia(True))
+            If strError = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+                strError = f_str_duplicarRegistroEnIntermedias("seg_perfil", a_int_idRegistroDuplicar, l_obj_seg_perfil.a_int_id, f_int_usuarioActual, f_str_empresaActual("seg_perfil"), f_str_licencia(True))
             End If
         Else
             strError = l_obj_seg_perfil.f_strActualizar(Nothing)

@@ -150,8 +150,8 @@ Partial Class controles_seg_rep_opcionReporte
             l_str_error = l_ins_opcionReporte.f_strInsertar(samm_web.web.f_str_licencia(True), samm_web.web.f_str_empresaActual, Nothing)
             ' This needs the id assigned by f_strInsertar, so it must stay after the insert. It
             ' passes the source id a_int_idRegistroDuplicar and the new id.
-            If (a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
-                Call f_str_duplicarRegistroEnIntermedias("rep_opcionReporte", a_int_idRegistroDuplicar, l_ins_opcionReporte.a_int_id, samm_web.web.f_int_usuarioActual, samm_web.web.f_str_empresaActual("rep_opcionReporte"), samm_web.web.f_str_licencia(True))
+            If l_str_error = "" AndAlso (a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
+                l_str_error = f_str_duplicarRegistroEnIntermedias("rep_opcionReporte", a_int_idRegistroDuplicar, l_ins_opcionReporte.a_int_id, samm_web.web.f_int_usuarioActual, samm_web.web.f_str_empresaActual("rep_opcionReporte"), samm_web.web.f_str_licencia(True))
             End If
         Else
             l_str_error = l_ins_opcionReporte.f_strActualizar(Nothing)

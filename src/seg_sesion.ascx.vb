@@ -136,9 +136,9 @@ Public Partial Class controles_seg_seg_sesion
         If a_int_idRegistroSeleccionado = 0 Then
             strError = lo.f_strInsertar(f_str_licencia(True), f_str_empresaActual, Nothing)
 
-            If a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If strError = "" AndAlso a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 'Duplicar las relaciones en las tablas intermedias
-                samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("seg_sesion", a_int_idRegistroDuplicar, lo.a_int_id, f_int_usuarioActual, f_str_empresaActual("seg_sesion"), f_str_licencia(True))
+                strError = samm_logica.Aplicacion.f_str_duplicarRegistroEnIntermedias("seg_sesion", a_int_idRegistroDuplicar, lo.a_int_id, f_int_usuarioActual, f_str_empresaActual("seg_sesion"), f_str_licencia(True))
             End If
 
 

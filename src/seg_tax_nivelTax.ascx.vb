@@ -249,8 +249,8 @@ Partial Class controles_seg_tax_nivelTax
         If a_int_idRegistroSeleccionado = 0 Then
             l_str_error = l_tax_nivelTax.f_strInsertar(Web.f_str_licencia(True), Web.f_str_empresaActual(), Nothing)
             'Si el estado del formulario es Creando se replican los datos de las tablas intermedias
-            If (a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("tax_nivelTax", a_int_idRegistroDuplicar, l_tax_nivelTax.a_int_id, Web.f_int_usuarioActual, Web.f_str_empresaActual("tax_nivelTax"), Web.f_str_licencia(True))
+            If l_str_error = "" AndAlso (a_enu_estadoFormulario = enu_estadoFormulario.duplicar) Then
+                l_str_error = Aplicacion.f_str_duplicarRegistroEnIntermedias("tax_nivelTax", a_int_idRegistroDuplicar, l_tax_nivelTax.a_int_id, Web.f_int_usuarioActual, Web.f_str_empresaActual("tax_nivelTax"), Web.f_str_licencia(True))
             End If
         Else
             l_str_error = l_tax_nivelTax.f_strActualizar(Nothing)

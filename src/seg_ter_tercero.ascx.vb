@@ -616,9 +616,9 @@ Partial Public Class controles_seg_ter_tercero
             ' When duplicating, the rows of the intermediate tables are copied from
             ' a_int_idRegistroDuplicar to the newly inserted id. This needs ter_tercero.a_int_id
             ' to be filled by the insert above.
-            If Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
+            If v_str_guardarRegistro = "" AndAlso Me.a_enu_estadoFormulario = enu_estadoFormulario.duplicar Then
                 'Duplicamos todos los registros
-                Aplicacion.f_str_duplicarRegistroEnIntermedias("ter_tercero", Me.a_int_idRegistroDuplicar, ter_tercero.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("ter_tercero"), web.f_str_licencia(True))
+                v_str_guardarRegistro = Aplicacion.f_str_duplicarRegistroEnIntermedias("ter_tercero", Me.a_int_idRegistroDuplicar, ter_tercero.a_int_id, web.f_int_usuarioActual, web.f_str_empresaActual("ter_tercero"), web.f_str_licencia(True))
             End If
 
             If v_str_guardarRegistro = "" Then

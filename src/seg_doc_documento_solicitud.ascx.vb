@@ -105,6 +105,13 @@ Partial Public Class controles_seg_doc_documento_solicitud
                                             ol_trazabilidad.a_int_id_sucursal = ol_equipo.a_int_id_sucursal
                                             ol_trazabilidad.a_dat_fecha_ff = fec_fecha_fh.FechaSeleccionada
                                             a_str_uid = ol_solicitud.f_str_getUid
+                                            ' An existing request records the reading typed in the shown box here; a new one
+                                            ' records it after its insert, below.
+                                            If ol_solicitud.a_int_id > 0 AndAlso txt_horometro.Visible Then str_msgError = ol_trazabilidad.f_strInsertar(samm_web.web.f_str_licencia(True), samm_web.web.f_str_empresaActual("equ_trazabilidad"), Nothing)
+                                            If str_msgError <> "" Then
+                                                lbl_mensaje.Text = res_mensajes.errorGuardar & ": " & str_msgError
+                                                Exit Sub
+                                            End If
 
 
                                         Else
@@ -204,7 +211,7 @@ Partial Public Class controles_seg_doc_documento_solicitud
                 End If
                 ' Only after an insert (a draft has no id yet); the creation actions run once, below.
                 If str_msgError = "" AndAlso ol_solicitud.a_int_id > 0 Then
-                    ol_solicitud.a_int_id_equipo = bus_equipo.ValorSeleccionado
+                    If bus_equipo.ValorSeleccionado <> -1 Then ol_solicitud.a_int_id_equipo = bus_equipo.ValorSeleccionado
                     ' This second pass over the same settings runs after the insert, so the
                     ' hour-meter update is recorded against the new document id.
                     For Each row1 As DataRow In ol_dttCampos.Rows

@@ -47,8 +47,12 @@ Public Class SolicitudTest
         Conexion.f_int_ejecutar("update doc_documento set fecha_fh=@p0 where id=@p1", Date.Today.AddDays(-2).AddHours(9), id)
         s.ElegirFila(Regex.Matches(grilla, "Select\$").Count - 1)
         Assert.Equal(CStr(numero), s.Valor("txt_documento_numero"))
-        s.Enviar(New Dictionary(Of String, String) From {{"txt_telefono", "3001234567"}}, "imbGuardar")
+        ' Picking the equipment again shows its hour-meter box; the reading typed there is recorded against the request.
+        s.Enviar(New Dictionary(Of String, String) From {{"bus_equipo$drpListado", ""}})
+        s.Enviar(New Dictionary(Of String, String) From {{"bus_equipo$drpListado", CStr(equipo)}})
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_telefono", "3001234567"}, {"txt_horometro", "115"}}, "imbGuardar")
         Assert.Equal("3001234567", Conexion.f_obj_escalar("select telefono from `doc_documento.solicitud` where id=@p0", id).ToString())
+        Assert.Equal(1, CInt(Conexion.f_obj_escalar("select count(*) from equ_trazabilidad where id_documento=@p0 and id_equipo=@p1 and horometro=115", id, equipo)))
 
         ' The copy is a new request with its own number, the source's date and a deadline of that date plus the priority's hours.
         s.Enviar(Nothing, "btn_duplicar")

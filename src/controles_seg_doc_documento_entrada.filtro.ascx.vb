@@ -15,12 +15,12 @@ Partial Public Class controles_seg_doc_documento_entrada
     End Function
 
     ''' <summary>
-    ''' Passes the text through only when IsNumeric accepts it. Otherwise it returns NULL, and a
-    ''' comparison with NULL is never true in SQL, so "abc" in a bound gives "col &gt;= NULL" and no
-    ''' rows rather than a syntax error.
+    ''' Writes the number that IsNumeric accepts in SQL's form, for example "1.000,5" (es-CO) gives
+    ''' 1000.5. Otherwise it returns NULL, and a comparison with NULL is never true in SQL, so "abc"
+    ''' in a bound gives "col &gt;= NULL" and no rows rather than a syntax error.
     ''' </summary>
     Private Shared Function f_str_sqlNumero(ByVal valor As String) As String
-        If IsNumeric(valor) Then Return valor
+        If IsNumeric(valor) Then Return CDbl(valor).ToString(Globalization.CultureInfo.InvariantCulture)
         Return "NULL"
     End Function
 

@@ -40,6 +40,9 @@ Public Class EntradaTest
         Dim grilla = Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value
         Assert.Contains(asunto, grilla)
         Assert.DoesNotContain(otro, grilla)
+        ' An upper bound typed with a thousands point and a decimal comma is read as 1000.5, so the total of 0 still matches.
+        s.Enviar(New Dictionary(Of String, String) From {{"txt_asunto", asunto}, {"txt_total_bus", "1.000,5"}}, "imbGuardar")
+        Assert.Contains(asunto, Regex.Match(s.Html, "<table[^>]*grd.*?</table>", RegexOptions.Singleline).Value)
 
         s.ElegirFila(0)
         Assert.Equal(asunto, s.Valor("txt_asunto"))
